@@ -1,0 +1,54 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents UndoButton As System.Windows.Forms.Button
+    Friend WithEvents T_ButtonFrame As System.Windows.Forms.TextBox
+    Friend WithEvents EnterButton As System.Windows.Forms.Button
+    Friend WithEvents S_Trash As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ReadSource As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UsagePanel As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToPrimary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToSecondary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveSource As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveAs As System.Windows.Forms.ToolStripButton
+    Friend WithEvents WriteTob As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FileProperty As System.Windows.Forms.ToolStripButton
+    Friend WithEvents P_DepositNo As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents S_DepositNo As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents WebPage As System.Windows.Forms.WebBrowser
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents BackButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ForwardButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RetKey As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents Braws As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OriginalContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents SampleContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents JwordContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents SplitContainer7 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer8 As System.Windows.Forms.SplitContainer
+    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents RichTextBox2 As System.Windows.Forms.RichTextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents CheckedListBox1 As System.Windows.Forms.CheckedListBox
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ListCaption As System.Windows.Forms.TextBox
+    Friend WithEvents DepositTermList As System.Windows.Forms.RichTextBox
+    Friend WithEvents DepositTermListScroll As System.Windows.Forms.VScrollBar
+    Friend WithEvents SharedContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cMenu1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNewDeposit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCloseDeposit As System.Windows.Forms.ToolStripMenuItem
+End Class
