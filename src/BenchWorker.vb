@@ -26,6 +26,10 @@ Public Class BenchWorker
     Private MyStatus As Boolean
     'ChangeStatus
     Private m_ChangeStatus As Short
+    Public Enum eChanged As Short
+        NoChange = 0
+        Changed = 1
+    End Enum
     'MakeEntry()
     Private m_Meaning1 As String
     Private m_Meaning2 As String

@@ -126,7 +126,8 @@ Partial Public Class FrmMain
         Dim temp() As xtDefinition.CheckedItem
         Dim Words() As String
 
-        Words = s.Split(" "c)
+        ' The saved text starts with the "\" that sConFirmTargetSave puts before the pairs.
+        Words = s.TrimStart("\"c).Split(" "c)
         temp = Nothing
 
         ' Step 2 walks the pairs, so Index ends at half the token count.

@@ -323,3 +323,9 @@ Public Class ListContents
         Application.DoEvents()
     End Sub
 End Class
+
+''' <summary>リストのスクロール方向（ScrollEventType.SmallDecrement / SmallIncrement と同じ値）</summary>
+Public Enum ScrollDirection
+    up = 0
+    down = 1
+End Enum
