@@ -39,8 +39,9 @@ Partial Public Class FrmMain
 
         ' When clsDepositKeeper(depo) is True, the user chooses: Cancel leaves the store alone, No
         ' keeps its entries and passes AcceptInitialRecord False to gImport, and Yes discards
-        ' every entry and marks ChangeStatus "*".
-        If clsDepositKeeper(depo) = True Then
+        ' every entry and marks ChangeStatus "*". A tsc or xml file, which is not imported below,
+        ' is not asked about.
+        If clsDepositKeeper(depo) = True And Not (cFileExpander(path) = "tsc" Or cFileExpander(path) = "xml") Then
 
             ans = "この訳語倉庫は他の訳語集で使用中です。すべてを削除して新しい訳語集ファイルの内容に置き換えますか。" & vbCrLf & vbCrLf & "(「いいえ」をクリックすると訳語エントリだけを読み込んで現在の訳語倉庫に追加します。)"
             ttl = "訳語集ファイルの置き換え"

@@ -171,7 +171,8 @@ Public Class Pdic
 
         TmpStr = ent.Jword
         For ix = 0 To TmpStr.Length - 1
-            w_ = TmpStr(ix)
+            ' Read from ent.Jword: TmpStr is reused below for each finished part.
+            w_ = ent.Jword(ix)
             ' Only with cm is each "|"-separated part trimmed on its own; otherwise the whole text
             ' is trimmed once at the end.
             If cm AndAlso CType(w_, String) = "|" Then

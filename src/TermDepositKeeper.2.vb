@@ -240,7 +240,9 @@ Partial Public Class TermDepositKeeper
             Select Case fmt
                 Case TermFormat.xtMulti, TermFormat.xtDual, TermFormat.LogoVistt
                     labelsn = sReadLabel(depo, fmt, op) 'ラベルの読み込み
-                    ' A negative label count aborts the import and returns 0.
+                    ' A negative label count aborts the import and returns 0; the log opened above is
+                    ' closed (and, being empty, deleted) first.
+                    If labelsn <= 0 Then myLogger.gCloseLog() : p.Visible = False
                     If labelsn < 0 Then Exit Function
                     If labelsn = 0 Then
                         MsgBox("先頭にラベルレコードがありません。")
@@ -317,6 +319,7 @@ Partial Public Class TermDepositKeeper
             Case TermFormat.LogoVistt
                 Dim myLv As New Logovista
                 myLv.gWriteFile(Deposit(depo).TerminologyItems, fname, uiCommonProgressBar, False)
+                gExport = Deposit(depo).TerminologyItems.Count
             Case TermFormat.Pdic
                 Dim myPdic As New Pdic
                 myPdic.gWriteFile(Deposit(depo).TerminologyItems, fname, uiCommonProgressBar, True, True, True)

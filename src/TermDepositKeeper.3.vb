@@ -554,6 +554,9 @@ Partial Public Class TermDepositKeeper
         Dim UnpackDelimiter As String
         Dim NotImported As Integer 'Count of undirectlly imported items
 
+        ' The properties are cleared only when the file's labels replace them (hd); an append
+        ' (いいえ) keeps the store's own.
+        If hd Then
         With TermDeposit(depo).Label
             .GlossaryName = ""
             .OriginalDocument = ""
@@ -564,6 +567,7 @@ Partial Public Class TermDepositKeeper
             .History = ""
             .EditorsMemo = ""
         End With
+        End If
 
         ' recfmt 3 and 7 are tab-separated and 5 is comma-separated. Returning here happens before
         ' any file is opened.

@@ -683,6 +683,8 @@ Partial Public Class TermDepositKeeper
 
         Dim cods As Integer
 
+        ' An empty key (an entry without 原語) has no letter to index.
+        If key = "" Then Exit Sub
         ' ProperCase upper-cases the first character, so "apple" and "Apple" both land in slot 3.
         cods = Asc(StrConv(key, vbProperCase))
         If cods < 65 Then
