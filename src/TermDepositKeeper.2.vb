@@ -299,6 +299,9 @@ Partial Public Class TermDepositKeeper
                 TermDeposit(depo).TerminologyItems.Sort()
             End If
             sGenerateKeyTable(depo)
+            ' The LogoVista and PDIC readers add to the list while the grid is still bound to it;
+            ' setting the same list again would not rebind, so the grid is unbound first.
+            TermDeposit(depo).DepositDataGrid.DataSource = Nothing
             TermDeposit(depo).DepositDataGrid.DataSource = TermDeposit(depo).TerminologyItems
             gRefleshDepositList()
         End If

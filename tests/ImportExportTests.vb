@@ -128,6 +128,7 @@ Public Class ImportExportTests
             Clear()
             Assert.Equal("", Import(file))
             Assert.Equal("読み込まれた訳語エントリ数　：　4", main.CommonMessage.Text)
+            Assert.Equal(4, clsDepositKeeper.Deposit(0).DepositDataGrid.Rows.Count)
             Dim x As String = New String("x"c, 27), mask As String = "@" & New String("x"c, 26)
             Assert.Equal(New String() {
                 "apple¦NOUN¦りんご¦¦¦¦apples¦¦¦¦¦¦¦¦P¦aple¦¦¦" & mask & "¦" & x & "¦" & x,
@@ -152,6 +153,7 @@ Public Class ImportExportTests
             Clear()
             Assert.Equal("入力ファイル形式の指定", Import(file, Format("PDIC")))
             Assert.Equal("読み込まれた訳語エントリ数　：　3", main.CommonMessage.Text)
+            Assert.Equal(3, clsDepositKeeper.Deposit(0).DepositDataGrid.Rows.Count)
             Assert.Equal(New String() {
                 "apple¦¦りんご|林檎¦¦¦¦¦¦¦¦¦果物¦An apple a day, keeps the doctor away.¦¦¦¦¦¦¦¦",
                 "box, large¦¦大箱¦¦¦¦¦¦¦¦¦¦say ""big""¦¦¦¦¦¦¦¦",
