@@ -214,7 +214,12 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub mnu_User_Click(sender As Object, e As EventArgs) Handles mnu_User.Click
-        System.Diagnostics.Process.Start("http://www.homepage.example/~author/")
+        Try
+            System.Diagnostics.Process.Start("http://www.homepage.example/~author/")
+        Catch
+            MsgBox("mnu_User_Clickで予期しないエラーが発生しました。" & vbCr &
+                "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
+        End Try
     End Sub
 
     ''' <summary>
