@@ -54,9 +54,9 @@ Public Module xtCommonSubroutine
         Return (s & "").TrimEnd(ChrW(13), ChrW(10))
     End Function
 
-    ''' <summary>oldStr をすべて newStr に置き換える</summary>
+    ''' <summary>oldStr をすべて newStr に置き換える（英字の大文字小文字は区別しない。UrlEncode は "/" を "%2f" と返す）</summary>
     Public Function cReplaceChr(ByVal s As String, ByVal oldStr As String, ByVal newStr As String) As String
-        Return (s & "").Replace(oldStr, newStr)
+        Return Regex.Replace(s & "", Regex.Escape(oldStr), Function(m) newStr, RegexOptions.IgnoreCase)
     End Function
 
     ''' <summary>タブを「→」に置き換える（引数を書き換える）</summary>
