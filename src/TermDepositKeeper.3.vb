@@ -370,7 +370,7 @@ Partial Public Class TermDepositKeeper
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         If Opt.LabelTransfer = 1 Then
-            If LabelContents Then TermDeposit(SecondaryDeposit).Label = TermDeposit(PrimaryDeposit).Label
+            If LabelContents Then TermDeposit(SecondaryDeposit).Label = TermDeposit(PrimaryDeposit).Label.Clone()
         End If
 
         'confirm the transfer method'
@@ -384,7 +384,7 @@ Partial Public Class TermDepositKeeper
 
         uiForm.TransferStart.Text = "中止"
         ' Both grids stay unbound while TerminologyItems is changed and are rebound after the
-        ' sort.
+        ' sort, or on a cancel.
         TermDeposit(PrimaryDeposit).DepositDataGrid.DataSource = Nothing '2013.06.20'
         TermDeposit(SecondaryDeposit).DepositDataGrid.DataSource = Nothing '2013.06.20'
         With uiCommonProgressBar
@@ -406,6 +406,8 @@ Partial Public Class TermDepositKeeper
                 sPutMessage("処理が打ち切られました。")
                 uiForm.TransferStart.Text = "移送開始"
                 uiCommonProgressBar.Visible = False
+                TermDeposit(PrimaryDeposit).DepositDataGrid.DataSource = TermDeposit(PrimaryDeposit).TerminologyItems
+                TermDeposit(SecondaryDeposit).DepositDataGrid.DataSource = TermDeposit(SecondaryDeposit).TerminologyItems
                 Exit Sub
             End If
 
@@ -465,7 +467,7 @@ Partial Public Class TermDepositKeeper
                             ' becomes 3. A non-negative result is the index of an equal item and
                             ' is kept as it is.
                             If I2 < 0 Then I2 = I2 * -1 - 1 'I2>0の時はソートキーの重複'
-                            TermDeposit(SecondaryDeposit).TerminologyItems.RemoveAt(I2) 'この場合削除排除を行う'
+                            TermDeposit(SecondaryDeposit).TerminologyItems.RemoveAt(n) 'この場合削除排除を行う'
                             I1 = gInsert(SecondaryDeposit, Acceptable, I2, False)
                         Case 1 'Insert unconditiionally'
                             DupEntryStatus = "追加する"

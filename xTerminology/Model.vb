@@ -9,6 +9,11 @@ Public Class DicLabel
     Public History As String = ""
     Public EditorsMemo As String = ""
     Public XmlComment() As String
+
+    ''' <summary>複写（移送で別の訳語倉庫に移すプロパティが元の訳語倉庫と共有されないように）</summary>
+    Public Function Clone() As DicLabel
+        Return CType(MemberwiseClone(), DicLabel)
+    End Function
 End Class
 
 ''' <summary>訳語倉庫リストの1行（プロパティの順が列の順）</summary>
