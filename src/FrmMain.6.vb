@@ -378,9 +378,9 @@ Partial Public Class FrmMain
             ' zero or below moves forward by one. For example, Value 10 gives a new value of 9 or
             ' 11.
             If e.Delta > 0 Then
-                clsListContents.gScrollList(clsDepositKeeper.CurrentPrimary, ScrollEventType.SmallDecrement, oldValue - 1, oldValue)
+                clsListTransferPrimary.gScrollList(clsDepositKeeper.CurrentPrimary, ScrollEventType.SmallDecrement, oldValue - 1, oldValue)
             Else
-                clsListContents.gScrollList(clsDepositKeeper.CurrentPrimary, ScrollEventType.SmallIncrement, oldValue + 1, oldValue)
+                clsListTransferPrimary.gScrollList(clsDepositKeeper.CurrentPrimary, ScrollEventType.SmallIncrement, oldValue + 1, oldValue)
             End If
             P_ScrollBar.Focus()
         Catch
@@ -412,9 +412,9 @@ Partial Public Class FrmMain
             Dim oldValue As Integer = S_ScrollBar.Value
             ' This uses the same one-step mapping as the primary scroll bar.
             If e.Delta > 0 Then
-                clsListContents.gScrollList(clsDepositKeeper.CurrentSecondary, ScrollEventType.SmallDecrement, oldValue - 1, oldValue)
+                clsListTransferSecondary.gScrollList(clsDepositKeeper.CurrentSecondary, ScrollEventType.SmallDecrement, oldValue - 1, oldValue)
             Else
-                clsListContents.gScrollList(clsDepositKeeper.CurrentSecondary, ScrollEventType.SmallIncrement, oldValue + 1, oldValue)
+                clsListTransferSecondary.gScrollList(clsDepositKeeper.CurrentSecondary, ScrollEventType.SmallIncrement, oldValue + 1, oldValue)
             End If
             S_ScrollBar.Focus()
         Catch
