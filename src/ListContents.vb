@@ -301,7 +301,9 @@ Public Class ListContents
         ' Assigning Text replaces the whole content, so indent and font are reapplied to all text
         ' on every load.
         MyPanel.Visible = False
-        MyPanel.Text = buf
+        ' Mono's RichTextBox breaks lines only at LF; one CR becomes one LF, so the held offsets
+        ' still hold.
+        MyPanel.Text = buf.Replace(vbCr, vbLf)
         sSetIndent(0, 40)
         sActivateFont()
         MyPanel.Visible = True
