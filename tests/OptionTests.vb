@@ -1,0 +1,84 @@
+''' <summary>J37: the options dialog (frmMainOption) from its buttons and the menu.</summary>
+Public Class OptionTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        clsListOption.gReset()
+        clsConfirmOption.gReset()
+        clsTransferOption.gReset()
+        Program.Invoke(Program.Main(), "sSaveMySettings")
+    End Sub
+
+    ''' <summary>Opens the dialog through a handler of the main window; fill sets it and returns OK or Cancel.</summary>
+    Private Shared Function Show(ByVal handler As String, ByVal fill As Func(Of frmMainOption, DialogResult)) As Dialogs
+        Dim main As FrmMain = Program.Main()
+        Using dlg As New Dialogs(New Func(Of Form, DialogResult)(Function(f) fill(CType(f, frmMainOption))))
+            Program.Invoke(main, handler, main, EventArgs.Empty)
+            Return dlg
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub OkFromTheMenuAppliesTheOptionsAtOnce()
+        Dim page As Integer = -1
+        Show("mnu_ConfirmOption_Click", Function(o)
+                                             page = o.OptionTabControl.SelectedIndex
+                                             o.OptCharLarge.Checked = True
+                                             o.OptOrderAlphabet.Checked = True
+                                             o.OptionEachJword.Checked = True
+                                             o.OK_Button.PerformClick()
+                                             Return DialogResult.OK
+                                         End Function)
+        Assert.Equal(1, page)
+        Assert.Equal(0S, clsListOption.FontSize)
+        Assert.Equal(1S, clsConfirmOption.ListingOrder)
+        Assert.Equal(1S, clsTransferOption.TransferUnit)
+        Assert.Equal(18.0F, Program.Main().DepositTermList.SelectionFont.SizeInPoints)
+    End Sub
+
+    <Fact>
+    Public Sub EachButtonOpensItsPage_CancelLeavesTheOptions_AndResetActsAtOnce()
+        Dim pages As New List(Of Integer)
+        For Each h As String In {"ListOptionButton_Click", "RetrieveOptionButton_Click", "ConfirmOptionButton_Click", "TransferOptionButton_Click"}
+            Show(h, Function(o)
+                        pages.Add(o.OptionTabControl.SelectedIndex)
+                        o.OptCharSmall.Checked = True
+                        o.OptionMerge.Checked = True
+                        Return DialogResult.Cancel
+                    End Function)
+        Next
+        Assert.Equal({0, 0, 1, 2}, pages)
+        Assert.Equal(1S, clsListOption.FontSize)
+        Assert.Equal(0S, clsTransferOption.EntryDuplicate)
+        clsTransferOption.EntryDuplicate = 2
+        clsConfirmOption.Mark = 0
+        Dim shown As Boolean
+        Show("TransferOptionButton_Click", Function(o)
+                                               shown = o.OptionReplace.Checked
+                                               o.ResetOption.PerformClick()
+                                               Return DialogResult.Cancel
+                                           End Function)
+        Assert.True(shown)
+        Assert.Equal(0S, clsTransferOption.EntryDuplicate)
+        Assert.Equal(1S, clsConfirmOption.Mark)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsSurviveARestart()
+        Show("TransferOptionButton_Click", Function(o)
+                                               o.OptCharSmall.Checked = True
+                                               o.OptSourceGreen.Checked = True
+                                               o.CheckCommaToPipe.Checked = True
+                                               o.OptionMerge.Checked = True
+                                               o.CheckInheritLevel.Checked = False
+                                               o.OK_Button.PerformClick()
+                                               Return DialogResult.OK
+                                           End Function)
+        Program.Restart()
+        Assert.Equal(2S, clsListOption.FontSize)
+        Assert.Equal(1S, clsConfirmOption.MarkColorSource)
+        Assert.Equal(1S, clsTransferOption.CommaToPipe)
+        Assert.Equal(3S, clsTransferOption.EntryDuplicate)
+        Assert.Equal(0S, clsTransferOption.InheritLevel)
+    End Sub
+End Class
