@@ -369,10 +369,6 @@ Partial Public Class TermDepositKeeper
         Dim CursorSave As Cursor = System.Windows.Forms.Cursor.Current
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-        If Opt.LabelTransfer = 1 Then
-            If LabelContents Then TermDeposit(SecondaryDeposit).Label = TermDeposit(PrimaryDeposit).Label.Clone()
-        End If
-
         'confirm the transfer method'
         Dim msg As String = sTransferBeginningMessage(PrimaryDeposit, SecondaryDeposit, Opt)
         ' DefaultButton2 makes No the default, so pressing Enter does not start a transfer.
@@ -381,6 +377,10 @@ Partial Public Class TermDepositKeeper
                                     MsgBoxStyle.DefaultButton2
         ConfirmTransfer = MsgBox(msg, mstyle, "移送方法の確認") '20160302'
         If ConfirmTransfer = MsgBoxResult.No Then Exit Sub
+
+        If Opt.LabelTransfer = 1 Then
+            If LabelContents Then TermDeposit(SecondaryDeposit).Label = TermDeposit(PrimaryDeposit).Label.Clone()
+        End If
 
         uiForm.TransferStart.Text = "中止"
         ' Both grids stay unbound while TerminologyItems is changed and are rebound after the

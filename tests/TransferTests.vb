@@ -115,8 +115,11 @@ Public Class TransferTests
     Public Sub RefusedForAnEmptyPrimary_WhenNotConfirmed_WithoutASecondary_AndWithoutAPrimary()
         Assert.Equal("プライマリ訳語倉庫には移送する訳語エントリはありません", Transfer(DialogResult.OK).All)
         Fill(P, E("apple", "NOUN", "りんご"))
+        clsTransferOption.LabelTransfer = 1
+        clsDepositKeeper.Deposit(P).Label.GlossaryName = "用語集A"
         Assert.Contains("以下の要領で", Transfer(DialogResult.No).All)
         Assert.Empty(Items(S))
+        Assert.Equal("", clsDepositKeeper.Deposit(S).Label.GlossaryName)
         CloseStore(S)
         Assert.Equal("移送先のセカンダリ訳語倉庫が指定されていません", Transfer(DialogResult.OK).All)
         CloseStore(P)
