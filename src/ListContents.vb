@@ -302,9 +302,11 @@ Public Class ListContents
         ' on every load.
         MyPanel.Visible = False
         ' Mono's RichTextBox breaks lines only at LF; one CR becomes one LF, so the held offsets
-        ' still hold.
+        ' still hold. On Mono the font then reaches the whole text only if the selection that
+        ' sSetIndent leaves is cleared first.
         MyPanel.Text = buf.Replace(vbCr, vbLf)
         sSetIndent(0, 40)
+        MyPanel.SelectionLength = 0
         sActivateFont()
         MyPanel.Visible = True
     End Sub

@@ -33,7 +33,9 @@ Public Class OptionTests
         Assert.Equal(0S, clsListOption.FontSize)
         Assert.Equal(1S, clsConfirmOption.ListingOrder)
         Assert.Equal(1S, clsTransferOption.TransferUnit)
-        Assert.Equal(18.0F, Program.Main().DepositTermList.SelectionFont.SizeInPoints)
+        Dim list As RichTextBox = Program.Main().DepositTermList
+        list.SelectionStart = list.Text.TrimEnd().Length - 1
+        Assert.Equal(18.0F, list.SelectionFont.SizeInPoints)
     End Sub
 
     <Fact>
