@@ -301,8 +301,12 @@ Public Class ListContents
         ' Assigning Text replaces the whole content, so indent and font are reapplied to all text
         ' on every load.
         MyPanel.Visible = False
-        MyPanel.Text = buf
+        ' Mono's RichTextBox breaks lines only at LF; one CR becomes one LF, so the held offsets
+        ' still hold. On Mono the font then reaches the whole text only if the selection that
+        ' sSetIndent leaves is cleared first.
+        MyPanel.Text = buf.Replace(vbCr, vbLf)
         sSetIndent(0, 40)
+        MyPanel.SelectionLength = 0
         sActivateFont()
         MyPanel.Visible = True
     End Sub
