@@ -67,7 +67,7 @@ Public Class TobFileManager
     End Sub
 
     ''' <summary>
-    ''' 活用語尾取得用辞書（TOB）を読み、弁別テーブルを作成する。例外は出さない。
+    ''' 活用語尾取得用辞書（TOB）を読み、ヘッダをプロパティに入れ、弁別テーブルを作成する。例外は出さない。
     ''' 戻り値：0 正常、1 ファイル名なし、2 ファイルがない、3 読み込みエラー、4 TOB ではない、
     ''' 5 サポートしない形式、6 壊れている
     ''' </summary>
@@ -85,9 +85,10 @@ Public Class TobFileManager
             Using r As New BinaryReader(New MemoryStream(data), New System.Text.UTF8Encoding(False))
                 If data.Length < 8 OrElse System.Text.Encoding.ASCII.GetString(r.ReadBytes(8)) <> Magic Then Return 4
                 If r.ReadInt32() <> LayoutVersion Then Return 5
-                r.ReadString()
-                For i As Integer = 1 To 4 : r.ReadBoolean() : Next
-                For i As Integer = 1 To 8 : r.ReadString() : Next
+                Version = r.ReadString()
+                ProductType = r.ReadBoolean() : PermitList = r.ReadBoolean() : PermitExtract = r.ReadBoolean() : Abbreviation = r.ReadBoolean()
+                GlossaryName = r.ReadString() : OriginalDocument = r.ReadString() : ApplicationField = r.ReadString() : GlossaryComment = r.ReadString()
+                Editors = r.ReadString() : Publisher = r.ReadString() : History = r.ReadString() : EditorsMemoHD2 = r.ReadString()
                 Dim n As Integer = r.ReadInt32()
                 If n < 0 Then Return 6
                 For i As Integer = 1 To n
