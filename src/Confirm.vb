@@ -204,7 +204,7 @@ Public Class Confirm
             ' replaces the box; when the clipboard holds no text, the previous box text is reused.
             If Not shift Then
                 dt = Clipboard.GetDataObject()
-                If dt.GetDataPresent(DataFormats.UnicodeText, True) Then
+                If dt IsNot Nothing AndAlso dt.GetDataPresent(DataFormats.UnicodeText, True) Then
                     cs = Cursor.Current
                     Cursor.Current = Cursors.WaitCursor
 
@@ -1219,7 +1219,8 @@ Public Class Confirm
         Call sResetMark(MyRetrievalList)
         MyRetrievalList.Text = ""
 
-        MyRetrievalList.Text = DisplayedTermsList
+        ' Mono's RichTextBox breaks lines only at LF, which also counts as one character like CR.
+        MyRetrievalList.Text = DisplayedTermsList.Replace(vbCr, vbLf)
 
         With MyRetrievalList
             .SelectionStart = 0

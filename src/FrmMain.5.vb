@@ -161,7 +161,8 @@ Partial Public Class FrmMain
 
         Dim index As Integer
 
-        For Each index In DepositCheckedList.CheckedIndices
+        ' A copy is walked: on Mono, CheckedIndices changes under the loop as rows are unticked.
+        For Each index In New ArrayList(DepositCheckedList.CheckedIndices)
             ' The table entry is cleared as well as the row, because other handlers read
             ' ConfirmDepositTable.
             ConfirmDepositTable(index).CheckState = False
