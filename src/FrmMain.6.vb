@@ -106,7 +106,7 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub SplitContainer2_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer2.DragEnter
+    Private Sub SplitContainer2_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer2.Panel1.DragEnter
         If e.Data.GetDataPresent("TermDepositList") Then
             e.Effect = DragDropEffects.Move
         Else
@@ -115,7 +115,7 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub SplitContainer2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer2.DragDrop
+    Private Sub SplitContainer2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer2.Panel1.DragDrop
         CommonMessage.Text = ""
         Dim PreviousCursor As Windows.Forms.Cursor = Windows.Forms.Cursor.Current
         Try
@@ -137,7 +137,7 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub SplitContainer3_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer3.DragEnter
+    Private Sub SplitContainer3_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer3.Panel2.DragEnter
         If e.Data.GetDataPresent("TermDepositList") Then
             e.Effect = DragDropEffects.Move
         Else
@@ -146,7 +146,7 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub SplitContainer3_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer3.DragDrop
+    Private Sub SplitContainer3_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SplitContainer3.Panel2.DragDrop
         Dim PreviousCursor As Windows.Forms.Cursor = Windows.Forms.Cursor.Current
         Try
             Windows.Forms.Cursor.Current = Cursors.WaitCursor

@@ -372,9 +372,10 @@ Partial Public Class TermDepositKeeper
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         sPutMessage("訳語集ファイル書き込み中")
         fileExp = cFileExpander(l)
-        ' The file extension chooses the writer: XML for tsc and xml, serialization for twh.
+        ' The file extension chooses the writer: serialization for twh, XML for any other (the
+        ' store was read as XML whatever its extension).
         Select Case fileExp
-            Case "tsc", "xml"
+            Case Is <> "twh"
                 sWriteXmlSource(depo, l, clsRegistry.XTSM)
 
             Case "twh"
@@ -394,7 +395,7 @@ Partial Public Class TermDepositKeeper
         fn = sAskFileUsed(fname)
         ' The same file may be saved again from its own deposit; it is refused only when another
         ' deposit uses it.
-        If fn > 0 AndAlso fn <> depo Then
+        If fn > 0 AndAlso fn <> depo + 1 Then
             MsgBox("指定されたファイルは訳語倉庫#" & fn & "で使用中です。")
             Exit Sub
         End If
@@ -403,7 +404,7 @@ Partial Public Class TermDepositKeeper
         sPutMessage("訳語集ファイル書き込み中")
         fileExp = cFileExpander(fname)
         Select Case fileExp
-            Case "tsc", "xml"
+            Case Is <> "twh"
                 sWriteXmlSource(depo, fname, clsRegistry.XTSM)
 
             Case "twh"
