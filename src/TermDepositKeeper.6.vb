@@ -115,7 +115,7 @@ Partial Public Class TermDepositKeeper
             uiDepositList.Columns(5).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             ' The previous row is restored only if it still exists. With no previous row,
             ' cellcursor stays 0 and the first row is selected.
-            If (cellcursor < DepositList.Length) Then uiDepositList.Item(0, cellcursor).Selected = True
+            If (cellcursor < DepositList.Length) Then uiDepositList.CurrentCell = uiDepositList.Item(0, cellcursor)
             If (m_CurrentPrimary <> -1) Then uiForm.P_DepositNo.Text = CStr(m_CurrentPrimary + 1)
             If (m_CurrentSecondary <> -1) Then uiForm.S_DepositNo.Text = CStr(m_CurrentSecondary + 1)
             EventDisabled = False
