@@ -58,6 +58,19 @@ Public Module Program
         Directory.CreateDirectory(d)
         Return d
     End Function
+
+    ''' <summary>Like Restart, but the new start reads these files from its command line (J02); the line is emptied again after it.</summary>
+    Public Function RestartWith(ParamArray files() As String) As FrmMain
+        Invoke(Main(), "sSaveMySettings")
+        started.Dispose()
+        GetType(FrmMain).Assembly.GetType("TermEdit.TermEditMainModule").TypeInitializer.Invoke(Nothing, Nothing)
+        SetCommandLine(files)
+        started = New FrmMain
+        started.Show()
+        Application.DoEvents()
+        SetCommandLine()
+        Return started
+    End Function
 End Module
 
 ''' <summary>
