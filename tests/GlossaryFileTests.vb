@@ -9,19 +9,6 @@ Public Class GlossaryFileTests
     Private main As FrmMain = Program.Main()
     Private ReadOnly dir As String = Program.Scratch()
 
-    ''' <summary>
-    ''' Disposes the windows still open when the test run ends. Mono otherwise finalizes them during the domain
-    ''' unload, after their fonts, and the run dies there (XplatUIX11 / GDI+ errors) with a failing exit code.
-    ''' </summary>
-    Shared Sub New()
-        AddHandler AppDomain.CurrentDomain.DomainUnload,
-            Sub()
-                For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-                    f.Dispose()
-                Next
-            End Sub
-    End Sub
-
     ''' <summary>A glossary file of three entries (s.tsc of jobs.md §5, with one property).</summary>
     Private Function Sample(ByVal name As String, Optional ByVal eword As String = "apple") As String
         Dim p As String = Path.Combine(dir, name)
@@ -384,7 +371,7 @@ Public Class GlossaryFileTests
         Dim file As String = Sample("s.tsc")
         Dim missing As String = Path.Combine(dir, "none.tsc")
         Using dlg As New Dialogs()
-            main = Program.RestartWith(file, missing)
+            main = Program.Restart(file, missing)
             Assert.Equal("指定されたファイルがありません。" & vbCr & missing, dlg.All)
         End Using
         Try

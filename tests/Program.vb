@@ -20,25 +20,30 @@ Public Module Program
 
     ''' <summary>The running main window; the first call starts the program (with no files named).</summary>
     Public Function Main() As FrmMain
-        If started Is Nothing Then
-            SetCommandLine()
-            started = New FrmMain
-            started.Show()
-            Application.DoEvents()
-        End If
+        If started Is Nothing Then Start()
         Return started
     End Function
+
+    ''' <summary>Starts the program with these files on its command line; the line is emptied again after it.</summary>
+    Private Sub Start(ParamArray files() As String)
+        SetCommandLine(files)
+        started = New FrmMain
+        started.Show()
+        Application.DoEvents()
+        SetCommandLine()
+    End Sub
 
     ''' <summary>
     ''' Quits as the program does (settings saved), then starts again as a new process would:
     ''' the shared objects of TermEditMainModule are made anew before FrmMain is created.
+    ''' The new start reads the files given here from its command line (J02).
     ''' </summary>
-    Public Function Restart() As FrmMain
+    Public Function Restart(ParamArray files() As String) As FrmMain
         Invoke(Main(), "sSaveMySettings")
         started.Dispose()
-        started = Nothing
         GetType(FrmMain).Assembly.GetType("TermEdit.TermEditMainModule").TypeInitializer.Invoke(Nothing, Nothing)
-        Return Main()
+        Start(files)
+        Return started
     End Function
 
     ''' <summary>Calls one of the main window's own (private) routines.</summary>
@@ -57,19 +62,6 @@ Public Module Program
         Dim d As String = Path.Combine(Path.GetTempPath(), "termedit-tests", Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
         Return d
-    End Function
-
-    ''' <summary>Like Restart, but the new start reads these files from its command line (J02); the line is emptied again after it.</summary>
-    Public Function RestartWith(ParamArray files() As String) As FrmMain
-        Invoke(Main(), "sSaveMySettings")
-        started.Dispose()
-        GetType(FrmMain).Assembly.GetType("TermEdit.TermEditMainModule").TypeInitializer.Invoke(Nothing, Nothing)
-        SetCommandLine(files)
-        started = New FrmMain
-        started.Show()
-        Application.DoEvents()
-        SetCommandLine()
-        Return started
     End Function
 End Module
 
@@ -91,7 +83,8 @@ Public Class Dialogs
                 Dim d As DialogResult = CType(r, DialogResult)
                 answers.Enqueue(Function(f) d)
             Else
-                answers.Enqueue(CType(r, Func(Of Form, DialogResult)))
+                Dim fill As [Delegate] = CType(r, [Delegate])
+                answers.Enqueue(Function(f) CType(fill.DynamicInvoke(f), DialogResult))
             End If
         Next
         Ticker.Start()
