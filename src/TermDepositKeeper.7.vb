@@ -540,7 +540,7 @@ Partial Public Class TermDepositKeeper
                             Case "後方一致"
                                 ' IndexOf finds the first occurrence, so the suffix is checked on
                                 ' its own. i <> -1 already means s is at least as long as key.
-                                If key = s.Substring(s.Length - key.Length, key.Length) Then Return True
+                                If LCase(key) = s.Substring(s.Length - key.Length, key.Length) Then Return True
                             Case "部分一致"
                                 If i >= 0 Then Return True
                             Case "完全一致"
