@@ -318,7 +318,7 @@ Partial Public Class FrmMain
         Try
 
             i = clsDepositKeeper.CurrentDeposit
-            If clsDepositKeeper.Deposit(i).TerminologyItems.Count = 0 Then
+            If i >= 0 AndAlso clsDepositKeeper.Deposit(i).TerminologyItems.Count = 0 Then
                 MsgBox("#" & i + 1 & "訳語倉庫には訳語エントリが登録されていないためこの操作は行われません。")
                 Exit Sub
             End If
