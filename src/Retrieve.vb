@@ -125,7 +125,6 @@ Public Class Retrieve
             End If
 
             MyPanel.Visible = True
-            ' gSaveResult leaves this store out of the list of save targets.
             RetrievedDeposit = depo
             RetrieveButton.Text = "検索開始"
             Cursor.Current = svCursor
@@ -156,11 +155,13 @@ Public Class Retrieve
         'Initialize combo box elements
         saveform.SaveDeposit.Items.Clear()
         saveform.SaveDeposit.Text = ""
+        ' The map is made anew: an old one would send the hits back into their own store.
+        svDepoList = Nothing
 
         If Not clsDepositKeeper.Deposit Is Nothing Then
             For cntr = 0 To clsDepositKeeper.Deposit.Length - 1
                 'Prevent the retrieval from saving to the sourse deposit
-                If cntr <> RetrievedDeposit Then
+                If cntr <> depo Then
                     ' svDepoList maps a combo position to a store index. With four stores and
                     ' results from store 1, the items read #1, #3, #4 and svDepoList is {0, 2, 3}.
                     ReDim Preserve tmpSavedepo(idx)
