@@ -468,7 +468,8 @@ Public Class Retrieve
         ' Assigning Text replaces the whole content, so indent and font are reapplied to all text
         ' on every load.
         MyPanel.Visible = False
-        MyPanel.Text = buf
+        ' Mono's RichTextBox breaks lines on LF only; LF keeps the length, so the offsets hold.
+        MyPanel.Text = buf.Replace(vbCr, vbLf)
         sSetIndent(0, 40)
         sActivateFont()
         MyPanel.Visible = True
