@@ -468,9 +468,11 @@ Public Class Retrieve
         ' Assigning Text replaces the whole content, so indent and font are reapplied to all text
         ' on every load.
         MyPanel.Visible = False
-        ' Mono's RichTextBox breaks lines on LF only; LF keeps the length, so the offsets hold.
+        ' Mono's RichTextBox breaks lines on LF only; LF keeps the length, so the offsets hold. On
+        ' Mono the font then reaches the whole text only if the selection sSetIndent leaves is cleared.
         MyPanel.Text = buf.Replace(vbCr, vbLf)
         sSetIndent(0, 40)
+        MyPanel.SelectionLength = 0
         sActivateFont()
         MyPanel.Visible = True
     End Sub
