@@ -4,8 +4,8 @@
 Public Class frmDiscard
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents msg As System.Windows.Forms.Label
-    Friend WithEvents ClearProperty As System.Windows.Forms.CheckBox
+    Public WithEvents msg As System.Windows.Forms.Label
+    Public WithEvents ClearProperty As System.Windows.Forms.CheckBox
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
 
