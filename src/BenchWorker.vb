@@ -531,9 +531,9 @@ Public Class BenchWorker
         'positiveAdjust
         L = ix(j) - ix(j - 1) - 1
         ' When the current segment is already exactly selected, the selection moves on to the next
-        ' segment, except from the first or the last segment.
+        ' segment, except from the last segment.
         If wd = Trim(Mid(MyForm.T_Jword.Text, ix(j - 1) + 1, L)) AndAlso _
-                    j < UBound(ix) AndAlso j <> 1 Then
+                    j < UBound(ix) Then
             j += 1
         End If
         ''based on j search for next value 
