@@ -403,6 +403,8 @@ Public Class BenchWorker
             'dialogue open 
             Obj = New frmChangeMessage
             Obj.FormParent = MyForm
+            ' Closing the dialog by its title bar clicks no button, which must count as cancel.
+            MyForm.FormResponse = 0
             Obj.ShowDialog()
             ' In the dialog, 1 replaces the old entry, 2 keeps it and adds the edited one, and any
             ' other answer cancels without touching the store.
@@ -415,7 +417,7 @@ Public Class BenchWorker
             End If
         ElseIf ret = 2 Then '新規入力の場合
             ReplaceDelete = False
-        ElseIf ret = 1 Then '英単語が変更なしの場合
+        ElseIf ret = 1 OrElse ret = 0 Then '英単語が変更なしの場合
             ReplaceDelete = True
         End If
         ' Status is cleared before the entry is read back, and DoEvents lets the unlocked menus
@@ -450,9 +452,9 @@ Public Class BenchWorker
         clsDepositKeeper.EventDisabled = False
 
         clsDepositKeeper.EventDisabled = True
-        ' The first selection is made with deposit events suppressed. The repeat selection below
-        ' runs with events enabled.
-        clsDepositKeeper.Deposit(depo).DepositDataGrid(0, idx).Selected = True
+        ' The entry's cell is made current with deposit events suppressed, so 削除 and 移送, which
+        ' take the grid's current row, act on it. The repeat selection below runs with events enabled.
+        clsDepositKeeper.Deposit(depo).DepositDataGrid.CurrentCell = clsDepositKeeper.Deposit(depo).DepositDataGrid(0, idx)
         clsDepositKeeper.EventDisabled = False
 
         clsDepositKeeper.Deposit(depo).DepositDataGrid(0, idx).Selected = True
