@@ -408,9 +408,10 @@ Partial Public Class TermDepositKeeper
             Next i
             Call gSwitchDeposit(depo, m_CurrentIndex)
 
-            ' Set again after gSwitchDeposit so the selection and scroll below run with it set.
+            ' Set again after gSwitchDeposit so the selection and scroll below run with it set. The
+            ' cell is made current, so the scroll and 削除/移送 (the current row) follow the jump.
             EventDisabled = True
-            TermDeposit(depo).DepositDataGrid(0, m_CurrentIndex).Selected = True
+            TermDeposit(depo).DepositDataGrid.CurrentCell = TermDeposit(depo).DepositDataGrid(0, m_CurrentIndex)
             TermDeposit(depo).DepositDataGrid.FirstDisplayedCell = TermDeposit(depo).DepositDataGrid.CurrentCell
             EventDisabled = False
 

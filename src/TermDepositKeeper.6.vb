@@ -22,6 +22,8 @@ Partial Public Class TermDepositKeeper
         uiForm.S_DepositNo.BackColor = Color.LightSteelBlue
         uiForm.P_DepositNo.BackColor = Color.LightSteelBlue
         If depo = -1 Then Exit Sub
+        ' The entry shown (Nothing for none); the selection handlers copy its 原語 into RetKey.
+        CurEntry = gReffByIndex(depo, idx)
         ' Suppresses grid event handlers while the selection is moved by code.
         EventDisabled = True
         Dim i As Integer
