@@ -137,6 +137,7 @@ Partial Public Class FrmMain
             ' duplicate's index.
             Select Case DoubleItemCheck.ShowDialog()
                 Case Windows.Forms.DialogResult.Cancel
+                    clsDepositKeeper.Deposit(depoto).DepositDataGrid.DataSource = clsDepositKeeper.Deposit(depoto).TerminologyItems
                     Exit Sub
                 Case Windows.Forms.DialogResult.OK
                     clsDepositKeeper.gDeleteTerm(depoto, lIndex, False)
