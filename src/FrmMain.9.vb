@@ -41,6 +41,8 @@ Partial Public Class FrmMain
                 clsDepositKeeper.Deposit(depo).DepositDataGrid.DataSource = Nothing
                 clsDepositKeeper.gDeleteTerm(depo, lIndex, False)
                 clsDepositKeeper.Deposit(depo).LimitOver = ""
+                ' Mono keeps the list's old binding position; a deleted last row leaves it past the end.
+                CType(BindingContext(clsDepositKeeper.Deposit(depo).TerminologyItems), CurrencyManager).Refresh()
                 clsDepositKeeper.Deposit(depo).DepositDataGrid.DataSource = clsDepositKeeper.Deposit(depo).TerminologyItems
                 ' An emptied store leaves no row to select, so -1 is passed on to gSwitchDeposit
                 ' below.

@@ -21,6 +21,9 @@ Partial Public Class TermDepositKeeper
         With TermDeposit(depo)
             .DepositDataGrid.DataSource = Nothing
             .TerminologyItems.Clear()
+            ' Mono keeps the list's old binding position, which the next rebind with entries trips over.
+            CType(uiForm.BindingContext(.TerminologyItems), CurrencyManager).Refresh()
+            .KeyTable = Nothing
             .RetrievedEntryIndex = Nothing
             If prop Then
                 .Label.GlossaryName = ""
