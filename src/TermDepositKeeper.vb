@@ -324,7 +324,8 @@ Partial Public Class TermDepositKeeper
             If Not newText Is Nothing Then
 
                 '' ADDED 2012.05.23
-                If DropSource = DropTarget Then
+                ' A drag from 登録確認's source text carries a new item (ID 0), never one of this grid.
+                If DropSource = DropTarget AndAlso newText.ID <> 0 Then
                     Exit Sub
                 End If
 
