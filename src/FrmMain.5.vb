@@ -34,7 +34,8 @@ Partial Public Class FrmMain
             deleteM.Enabled = False
         End If
 
-        If Clipboard.GetDataObject().GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject()
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             pasteM.Enabled = False
         End If
 

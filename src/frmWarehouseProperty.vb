@@ -371,7 +371,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         ' Clear must come first; without it each popup would append five more items to the old
@@ -398,7 +399,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         OriginalDocumentMenu.MenuItems.Clear()
@@ -423,7 +425,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         ApplicationFieldMenu.MenuItems.Clear()
@@ -448,7 +451,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         GlossaryCommentMenu.MenuItems.Clear()
@@ -473,7 +477,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         EditorsMenu.MenuItems.Clear()
@@ -498,7 +503,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         PublisherMenu.MenuItems.Clear()
@@ -523,7 +529,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         HistoryMenu.MenuItems.Clear()
@@ -548,7 +555,8 @@ Public Class frmWarehouseProperty
             mnuCopy.Enabled = False
             mnuDelete.Enabled = False
         End If
-        If Clipboard.GetDataObject.GetDataPresent(DataFormats.Text) = False Then
+        Dim clip As IDataObject = Clipboard.GetDataObject
+        If clip Is Nothing OrElse clip.GetDataPresent(DataFormats.Text) = False Then
             mnuPaste.Enabled = False
         End If
         EditorsMemoMenu.MenuItems.Clear()
