@@ -22,22 +22,6 @@ Public Class GlossaryFileTests
         Return p
     End Function
 
-    ''' <summary>Answers a (Mono) file dialog as a user does: types the path into the name box and presses its Open/Save button.</summary>
-    Private Function Choose(ByVal file As String) As Func(Of Form, DialogResult)
-        Return Function(f As Form)
-                   Dim boxes As New Stack(Of Control)(New Control() {f})
-                   While boxes.Count > 0
-                       Dim c As Control = boxes.Pop()
-                       If c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
-                       For Each k As Control In c.Controls
-                           boxes.Push(k)
-                       Next
-                   End While
-                   CType(f.AcceptButton, Button).PerformClick()
-                   Return f.DialogResult
-               End Function
-    End Function
-
     ''' <summary>Calls a handler of the main window, as a click on its menu item or button does.</summary>
     Private Sub Click(ByVal handler As String)
         Program.Invoke(main, handler, main, EventArgs.Empty)
@@ -55,7 +39,7 @@ Public Class GlossaryFileTests
                                                         o.PreRead.Checked = file IsNot Nothing
                                                         Return DialogResult.OK
                                                     End Function))
-        If file IsNot Nothing Then replies.Add(Choose(file))
+        If file IsNot Nothing Then replies.Add(Program.ChooseFile(file))
         Using New Dialogs(replies.ToArray())
             Click("mnuNewDeposit_Click")
         End Using
@@ -108,7 +92,7 @@ Public Class GlossaryFileTests
                                                       o.PrimaryPanel.Checked = True
                                                       Return DialogResult.OK
                                                   End Function
-        Using dlg As New Dialogs(fill, Choose(file))
+        Using dlg As New Dialogs(fill, Program.ChooseFile(file))
             Click("NewDeposit_Click")
         End Using
         Dim n As Integer = clsDepositKeeper.Deposit.Length - 1
@@ -190,7 +174,7 @@ Public Class GlossaryFileTests
         Dim file As String = Sample("s.tsc")
         SelectRow(n)
         Dim said As List(Of String) = StatusLines()
-        Using dlg As New Dialogs(Choose(file))
+        Using dlg As New Dialogs(Program.ChooseFile(file))
             Click("mnuReadSource_Click")
         End Using
         Assert.Contains("読み込まれた訳語エントリ数　：　3", said)
@@ -207,21 +191,21 @@ Public Class GlossaryFileTests
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim other As String = Sample("t.tsc", "zebra")
         SelectRow(n)
-        Using dlg As New Dialogs(Choose(other), DialogResult.Cancel)
+        Using dlg As New Dialogs(Program.ChooseFile(other), DialogResult.Cancel)
             Click("ReadSource_Click")
             Assert.StartsWith("訳語倉庫＃" & n + 1 & "は他の訳語集が使用中です。", dlg.Seen(1))
         End Using
         Assert.Equal(3, Store(n).TerminologyItems.Count)
         Assert.Equal("s.tsc", Store(n).FileName)
         Store(n).Label.GlossaryName = "残す"
-        Using New Dialogs(Choose(other), DialogResult.No)
+        Using New Dialogs(Program.ChooseFile(other), DialogResult.No)
             Click("ReadSource_Click")
         End Using
         Assert.Equal(6, Store(n).TerminologyItems.Count)
         Assert.Equal("zebra", CType(Store(n).TerminologyItems(5), TerminologyItem_A).Eword)
         Assert.Equal("残す", Store(n).Label.GlossaryName)
         Assert.Equal("*", Store(n).ChangeStatus)
-        Using New Dialogs(Choose(other), DialogResult.Yes)
+        Using New Dialogs(Program.ChooseFile(other), DialogResult.Yes)
             Click("ReadSource_Click")
         End Using
         Assert.Equal(3, Store(n).TerminologyItems.Count)
@@ -236,7 +220,7 @@ Public Class GlossaryFileTests
         System.IO.File.WriteAllText(file, "apple" & vbTab & "りんご")
         SelectRow(n)
         Dim said As List(Of String) = StatusLines()
-        Using New Dialogs(Choose(file))
+        Using New Dialogs(Program.ChooseFile(file))
             Click("mnuReadSource_Click")
         End Using
         Assert.Contains("XML文書の解析でエラーが発見されたため訳語集は読み込まれませんでした。", said)
@@ -281,7 +265,7 @@ Public Class GlossaryFileTests
         Dim kept As String = Entries(n)
         SelectRow(n)
         Dim said As List(Of String) = StatusLines()
-        Using New Dialogs(Choose(a))
+        Using New Dialogs(Program.ChooseFile(a))
             Click("mnuSaveAs_Click_1")
         End Using
         Assert.Contains("書込み完了　訳語エントリ数：　3", said)
@@ -305,7 +289,7 @@ Public Class GlossaryFileTests
         End Using
         Assert.True(File.Exists(a))
         ' another extension is written as XML too
-        Using New Dialogs(Choose(Path.Combine(dir, "b.txt")))
+        Using New Dialogs(Program.ChooseFile(Path.Combine(dir, "b.txt")))
             Click("SaveAs_Click")
         End Using
         Dim got As New List(Of TerminologyItem_A)
@@ -355,7 +339,7 @@ Public Class GlossaryFileTests
         Assert.Equal({"xtSchema.xsd", "xtHeadTypeA.xsd", "xtTermTypeA.xsd"}, panel.FileList.Items.Cast(Of String))
         Dim result As String = ""
         For Each file As String In {good, bad1, bad2}
-            Using New Dialogs(Choose(file))
+            Using New Dialogs(Program.ChooseFile(file))
                 Program.Invoke(panel, "Button1_Click", panel, EventArgs.Empty)
             End Using
             result &= panel.ValResult.Text & "|"

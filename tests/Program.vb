@@ -63,6 +63,22 @@ Public Module Program
         Directory.CreateDirectory(d)
         Return d
     End Function
+
+    ''' <summary>Answers a (Mono) file dialog as a user does: types the path into the name box and presses its Open/Save button.</summary>
+    Public Function ChooseFile(ByVal file As String) As Func(Of Form, DialogResult)
+        Return Function(f As Form)
+                   Dim boxes As New Stack(Of Control)(New Control() {f})
+                   While boxes.Count > 0
+                       Dim c As Control = boxes.Pop()
+                       If c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
+                       For Each k As Control In c.Controls
+                           boxes.Push(k)
+                       Next
+                   End While
+                   CType(f.AcceptButton, Button).PerformClick()
+                   Return f.DialogResult
+               End Function
+    End Function
 End Module
 
 ''' <summary>

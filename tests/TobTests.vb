@@ -21,21 +21,6 @@ Public Class TobTests
         Return fname
     End Function
 
-    ''' <summary>
-    ''' Answers Mono's file dialog (shown as a modal form): types the name into its file name box and
-    ''' presses its Open/Save button, as a user would.
-    ''' </summary>
-    Private Shared Function FileDialogAnswer(ByVal fname As String) As Func(Of Form, DialogResult)
-        Return Function(f)
-                   For Each c As Control In f.Controls
-                       If c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = fname
-                   Next
-                   If f.AcceptButton Is Nothing Then Return DialogResult.Cancel
-                   CType(f.AcceptButton, Button).PerformClick()
-                   Return DialogResult.OK
-               End Function
-    End Function
-
     <Fact>
     Public Sub J17_WriteTob_WritesTheHeaderAndEntries_AndSkipsAnEntryWithoutEword()
         Dim main As FrmMain = Program.Main()
@@ -57,7 +42,7 @@ Public Class TobTests
                                                          o.PermitList.Checked = True
                                                          Return DialogResult.OK
                                                      End Function
-        Using dlg As New Dialogs(permit, FileDialogAnswer(fname), DialogResult.OK)
+        Using dlg As New Dialogs(permit, Program.ChooseFile(fname), DialogResult.OK)
             Program.Invoke(main, "mnuWriteTOB_Click", main, EventArgs.Empty)
             Assert.Equal("原語の指定がないエントリが 1 件ありました。このエントリは無視しました。", dlg.Seen.Last())
         End Using
@@ -82,7 +67,7 @@ Public Class TobTests
         Using t As New Timer With {.Interval = 150}
             AddHandler t.Tick, Sub()
                                    For Each d As Form In Application.OpenForms
-                                       If d IsNot o AndAlso d.Modal AndAlso d.Visible Then t.Stop() : FileDialogAnswer(fname)(d) : Exit For
+                                       If d IsNot o AndAlso d.Modal AndAlso d.Visible Then t.Stop() : Program.ChooseFile(fname)(d) : Exit For
                                    Next
                                End Sub
             t.Start()
