@@ -407,9 +407,10 @@ Partial Public Class TermDepositKeeper
                 DropTargetIndex = TermDeposit(DropTarget).DepositDataGrid.CurrentRow().Index
 
 
-                ' In DragEventArgs.KeyState, bit 4 is the Shift key. The flag is read by the drag
+                ' In DragEventArgs.KeyState, bit 4 is the Shift key; Mono leaves it 0, so the
+                ' keyboard's own Shift state is read too. The flag is read by the drag
                 ' source after DoDragDrop returns, not here.
-                If e.KeyState And 4 Then
+                If (e.KeyState And 4) <> 0 OrElse (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then
                     ShiftKeyState = True
                 Else
                     ShiftKeyState = False
@@ -513,6 +514,7 @@ Partial Public Class TermDepositKeeper
 
                         ' 2015.07.17 ADDED FROM HERE
 
+                        ShiftKeyState = False                           ' Mono may drop after DoDragDrop returns; no stale flag
                         If TermDeposit(DropSource).DepositDataGrid.DoDragDrop(dataObj, DragDropEffects.Copy) = DragDropEffects.Copy AndAlso ShiftKeyState Then
 
                             EventDisabled = True
