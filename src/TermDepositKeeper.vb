@@ -514,7 +514,8 @@ Partial Public Class TermDepositKeeper
 
                         ' 2015.07.17 ADDED FROM HERE
 
-                        ShiftKeyState = False                           ' Mono may drop after DoDragDrop returns; no stale flag
+                        ' Mono may drop after DoDragDrop returns: a late drop must find no stale flag.
+                        ShiftKeyState = False
                         If TermDeposit(DropSource).DepositDataGrid.DoDragDrop(dataObj, DragDropEffects.Copy) = DragDropEffects.Copy AndAlso ShiftKeyState Then
 
                             EventDisabled = True
