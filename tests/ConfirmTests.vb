@@ -4,10 +4,6 @@
 ''' </summary>
 Public Class ConfirmTests
 
-    Private Const Head As String = "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf &
-        "<TermWarehouse xmlns=""http://www.xterminology.info/namespaces/termwarehouse"">" & vbLf &
-        "<Head><ProgramName>TermEdit 1.0【試用版】</ProgramName><TermFormat>a</TermFormat><GlossaryName>{0}</GlossaryName></Head><Terms>" & vbLf
-
     ''' <summary>Store A: "hard disk" (abbreviation HD), "disk", "drive", "run" (verb), with their forms.</summary>
     Private Const StoreA As String =
         "<Term><Eword>disk</Eword><Jword>ディスク</Jword><Part>NOUN</Part><Flection1>disks</Flection1></Term>" &
@@ -30,8 +26,7 @@ Public Class ConfirmTests
         End Using
         Dim n As Integer = clsDepositKeeper.Deposit.Length - 1
         If terms IsNot Nothing Then
-            Dim f As String = Path.Combine(Program.Scratch(), name & ".tsc")
-            File.WriteAllText(f, String.Format(Head, name) & terms & "</Terms></TermWarehouse>")
+            Dim f As String = Program.WriteGlossary(Path.Combine(Program.Scratch(), name & ".tsc"), name, terms)
             clsDepositKeeper.gLoadXMLSource(n, f)
             Program.Invoke(main, "sGetStatus")
             Program.Invoke(main, "sRefreshConfirmList")
@@ -43,10 +38,7 @@ Public Class ConfirmTests
     Private Shared Sub Close(ByVal main As FrmMain, ParamArray depos() As Integer)
         Array.Sort(depos) : Array.Reverse(depos)
         For Each n As Integer In depos
-            main.TermDepositList.CurrentCell = main.TermDepositList(0, n)
-            Using New Dialogs(DialogResult.Yes, DialogResult.Yes)
-                Program.Invoke(main, "mnuCloseDeposit_Click", main, EventArgs.Empty)
-            End Using
+            Program.CloseStore(n)
         Next
     End Sub
 

@@ -11,15 +11,10 @@ Public Class GlossaryFileTests
 
     ''' <summary>A glossary file of three entries (s.tsc of jobs.md §5, with one property).</summary>
     Private Function Sample(ByVal name As String, Optional ByVal eword As String = "apple") As String
-        Dim p As String = Path.Combine(dir, name)
-        File.WriteAllText(p, "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf &
-            "<TermWarehouse xmlns=""http://www.xterminology.info/namespaces/termwarehouse"">" &
-            "<Head><ProgramName>TermEdit 1.0【試用版】</ProgramName><TermFormat>a</TermFormat><GlossaryName>テスト用語集</GlossaryName></Head><Terms>" &
+        Return Program.WriteGlossary(Path.Combine(dir, name), "テスト用語集",
             "<Term><Eword>" & eword & "</Eword><Jword>りんご</Jword><Part>NOUN</Part><Flection1>apples</Flection1></Term>" &
             "<Term><Eword>hard disk</Eword><Jword>ハードディスク | 固定ディスク</Jword><Part>NOUN</Part><Abbreviation>HD</Abbreviation></Term>" &
-            "<Term><Eword>run</Eword><Jword>走る、実行する</Jword><Part>VERB</Part><Flection2>ran</Flection2></Term>" &
-            "</Terms></TermWarehouse>")
-        Return p
+            "<Term><Eword>run</Eword><Jword>走る、実行する</Jword><Part>VERB</Part><Flection2>ran</Flection2></Term>")
     End Function
 
     ''' <summary>Calls a handler of the main window, as a click on its menu item or button does.</summary>
@@ -72,10 +67,7 @@ Public Class GlossaryFileTests
     ''' <summary>Closes every store this test opened (訳語倉庫を閉じる) and puts store #1 back in the primary panel.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         While clsDepositKeeper.Deposit.Length > 1
-            SelectRow(clsDepositKeeper.Deposit.Length - 1)
-            Using New Dialogs(DialogResult.Yes, DialogResult.Yes)
-                Click("mnuCloseDeposit_Click")
-            End Using
+            Program.CloseStore(clsDepositKeeper.Deposit.Length - 1)
         End While
         If clsDepositKeeper.CurrentPrimary <> 0 Then Program.Invoke(main, "sToPrimary", 0)
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))

@@ -64,6 +64,23 @@ Public Module Program
         Return d
     End Function
 
+    ''' <summary>訳語倉庫を閉じる for this store (made current in the store list), answering はい to its questions.</summary>
+    Public Sub CloseStore(ByVal depo As Integer)
+        started.TermDepositList.CurrentCell = started.TermDepositList(0, depo)
+        Using New Dialogs(DialogResult.Yes, DialogResult.Yes)
+            Invoke(started, "mnuCloseDeposit_Click", started, EventArgs.Empty)
+        End Using
+    End Sub
+
+    ''' <summary>Writes a glossary file (.tsc) with this glossary name and these Term elements; returns its path.</summary>
+    Public Function WriteGlossary(ByVal file As String, ByVal glossaryName As String, ByVal terms As String) As String
+        IO.File.WriteAllText(file, "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf &
+            "<TermWarehouse xmlns=""http://www.xterminology.info/namespaces/termwarehouse"">" &
+            "<Head><ProgramName>TermEdit 1.0【試用版】</ProgramName><TermFormat>a</TermFormat><GlossaryName>" & glossaryName & "</GlossaryName></Head><Terms>" &
+            terms & "</Terms></TermWarehouse>")
+        Return file
+    End Function
+
     ''' <summary>Answers a (Mono) file dialog as a user does: types the path into the name box and presses its Open/Save button.</summary>
     Public Function ChooseFile(ByVal file As String) As Func(Of Form, DialogResult)
         Return Function(f As Form)

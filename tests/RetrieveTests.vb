@@ -22,17 +22,9 @@ Public Class RetrieveTests
     Public Sub Dispose() Implements IDisposable.Dispose
         opened.Reverse()
         For Each d As Integer In opened
-            CloseStore(d)
+            Program.CloseStore(d)
         Next
         main.MainTab.SelectTab(0)
-    End Sub
-
-    ''' <summary>削除 of a store, answering はい to both questions.</summary>
-    Private Sub CloseStore(ByVal depo As Integer)
-        main.TermDepositList.CurrentCell = main.TermDepositList(0, depo)
-        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
-            Invoke(main, "sCloseDeposit")
-        End Using
     End Sub
 
     <Fact>
@@ -125,7 +117,7 @@ Public Class RetrieveTests
         ' With every store closed, the handler's own message (an exception message before).
         opened.Clear()
         Do While clsDepositKeeper.Deposit IsNot Nothing
-            CloseStore(0)
+            Program.CloseStore(0)
         Loop
         Assert.Equal("検索する訳語倉庫が指定されていません。", Search("原語", "前方一致", "a"))
         Assert.Equal("検索キーが入力されていません。", Search("原語", "前方一致", ""))
@@ -146,9 +138,9 @@ Public Class RetrieveTests
             Invoke(main, "SaveRetrieval_Click", main, EventArgs.Empty)
         End Using
         opened.Clear()
-        CloseStore(t)
+        Program.CloseStore(t)
         Do While clsDepositKeeper.Deposit.Length > 1
-            CloseStore(0)
+            Program.CloseStore(0)
         Loop
         Search("原語", "部分一致", "disk")
         Using dlg As New Dialogs(DialogResult.Yes, DialogResult.OK)
@@ -156,7 +148,7 @@ Public Class RetrieveTests
             Assert.DoesNotContain("保存方法", dlg.Seen)
         End Using
         Assert.Equal("apple,disk,hard disk,run", Ewords(0))
-        CloseStore(0)
+        Program.CloseStore(0)
         StartAfresh()
     End Sub
 
@@ -284,11 +276,7 @@ Public Class RetrieveTests
     ''' sReadIn does after its file dialog, and selects it in the store list.
     ''' </summary>
     Private Function NewStore(ByVal terms() As String) As Integer
-        Dim f As String = Path.Combine(Program.Scratch(), "s.tsc")
-        File.WriteAllText(f, "<?xml version=""1.0"" encoding=""utf-8""?>" &
-            "<TermWarehouse xmlns=""http://www.xterminology.info/namespaces/termwarehouse""><Head>" &
-            "<ProgramName>TermEdit 1.0【試用版】</ProgramName><TermFormat>a</TermFormat></Head><Terms><Term>" &
-            String.Join("</Term><Term>", terms) & "</Term></Terms></TermWarehouse>")
+        Dim f As String = Program.WriteGlossary(Path.Combine(Program.Scratch(), "s.tsc"), "", "<Term>" & String.Join("</Term><Term>", terms) & "</Term>")
         Using dlg As New Dialogs(DialogResult.OK)
             Invoke(main, "sOpenDeposit")
         End Using

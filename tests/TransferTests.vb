@@ -18,7 +18,7 @@ Public Class TransferTests
     Public Sub Dispose() Implements IDisposable.Dispose
         clsTransferOption.gReset()
         While clsDepositKeeper.Deposit.Length > P
-            CloseStore(clsDepositKeeper.Deposit.Length - 1)
+            Program.CloseStore(clsDepositKeeper.Deposit.Length - 1)
         End While
         If keepPrimary >= 0 Then Program.Invoke(main, "sToPrimary", keepPrimary)
         If keepSecondary >= 0 Then Program.Invoke(main, "sToSecondary", keepSecondary)
@@ -34,13 +34,6 @@ Public Class TransferTests
         End Using
         Return clsDepositKeeper.Deposit.Length - 1
     End Function
-
-    Private Sub CloseStore(ByVal depo As Integer)
-        main.TermDepositList.CurrentCell = main.TermDepositList(0, depo)
-        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
-            Program.Invoke(main, "sCloseDeposit")
-        End Using
-    End Sub
 
     Private Shared Function E(ParamArray fields() As String) As TerminologyItem_A
         Return New TerminologyItem_A(0, fields)
@@ -120,9 +113,9 @@ Public Class TransferTests
         Assert.Contains("以下の要領で", Transfer(DialogResult.No).All)
         Assert.Empty(Items(S))
         Assert.Equal("", clsDepositKeeper.Deposit(S).Label.GlossaryName)
-        CloseStore(S)
+        Program.CloseStore(S)
         Assert.Equal("移送先のセカンダリ訳語倉庫が指定されていません", Transfer(DialogResult.OK).All)
-        CloseStore(P)
+        Program.CloseStore(P)
         Assert.Equal("移送元のプライマリ訳語倉庫が指定されていません", Transfer(DialogResult.OK).All)
     End Sub
 
