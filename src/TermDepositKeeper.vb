@@ -58,6 +58,7 @@ Partial Public Class TermDepositKeeper
     Private LastChange As Integer                             ' ソースの番地を覚えている変数。
     Private WorkingNumber As Integer                          ' 番号付きの作業用リスト名
     Private DDflag As Boolean                                 ' ドラッグアンドドロップ直後のセレクト
+    Private DropArrived As Boolean                            ' a drop has reached a grid since the drag began
     ''' <summary>
     ''' -1 means no drag source or target is set.
     ''' </summary>
@@ -312,6 +313,10 @@ Partial Public Class TermDepositKeeper
         Dim ret As Integer
         Dim xOldCursor As Cursor = Cursor.Current
 
+        DropArrived = True
+        ' In DragEventArgs.KeyState, bit 4 is the Shift key; Mono leaves it 0, so the keyboard's
+        ' own Shift state is read too, here at the drop, before a duplicate dialog outlasts it.
+        Dim shiftAtDrop As Boolean = (e.KeyState And 4) <> 0 OrElse (Control.ModifierKeys And Keys.Shift) = Keys.Shift
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim myDropList As DataGridView
@@ -407,10 +412,8 @@ Partial Public Class TermDepositKeeper
                 DropTargetIndex = TermDeposit(DropTarget).DepositDataGrid.CurrentRow().Index
 
 
-                ' In DragEventArgs.KeyState, bit 4 is the Shift key; Mono leaves it 0, so the
-                ' keyboard's own Shift state is read too. The flag is read by the drag
-                ' source after DoDragDrop returns, not here.
-                If (e.KeyState And 4) <> 0 OrElse (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then
+                ' The flag is read by the drag source after DoDragDrop returns, not here.
+                If shiftAtDrop Then
                     ShiftKeyState = True
                 Else
                     ShiftKeyState = False
@@ -514,9 +517,16 @@ Partial Public Class TermDepositKeeper
 
                         ' 2015.07.17 ADDED FROM HERE
 
-                        ' Mono may drop after DoDragDrop returns: a late drop must find no stale flag.
                         ShiftKeyState = False
-                        If TermDeposit(DropSource).DepositDataGrid.DoDragDrop(dataObj, DragDropEffects.Copy) = DragDropEffects.Copy AndAlso ShiftKeyState Then
+                        DropArrived = False
+                        Dim effect As DragDropEffects = TermDeposit(DropSource).DepositDataGrid.DoDragDrop(dataObj, DragDropEffects.Copy)
+                        ' Mono returns Copy as soon as it sends the drop, which may reach the
+                        ' target grid only afterwards: wait for it, a second at most.
+                        Dim waitEnd As Date = Now.AddSeconds(1)
+                        Do While effect = DragDropEffects.Copy AndAlso Not DropArrived AndAlso Now < waitEnd
+                            Application.DoEvents()
+                        Loop
+                        If effect = DragDropEffects.Copy AndAlso ShiftKeyState Then
 
                             EventDisabled = True
 

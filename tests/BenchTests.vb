@@ -91,8 +91,8 @@ Public Class BenchTests
         Return Nothing
     End Function
 
-    Private Sub Drop(ByVal depo As Integer, ByVal ent As TerminologyItem_A)
-        Dim e As New DragEventArgs(New DataObject("TerminologyItem_A", ent), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+    Private Sub Drop(ByVal depo As Integer, ByVal ent As TerminologyItem_A, Optional ByVal keyState As Integer = 0)
+        Dim e As New DragEventArgs(New DataObject("TerminologyItem_A", ent), keyState, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
         Program.Invoke(clsDepositKeeper, "sHandleDragDrop", clsDepositKeeper.Deposit(depo).DepositDataGrid, e)
     End Sub
 
@@ -359,6 +359,11 @@ Public Class BenchTests
         Drop(s, CType(Item(p, 1).Clone(), TerminologyItem_A))                            ' dragged over
         Assert.Equal("apple,apple,disk", Ewords(s))
         Assert.Equal("apple,disk", Ewords(p))
+        Assert.False(clsDepositKeeper.ShiftKeyState)
+        Using New Dialogs(DialogResult.Yes)                                               ' Shift held: the source is told to delete
+            Drop(s, CType(Item(p, 1).Clone(), TerminologyItem_A), 4)
+        End Using
+        Assert.True(clsDepositKeeper.ShiftKeyState)
     End Sub
 
     <Fact>
