@@ -37,11 +37,21 @@ Partial Public Class FrmMain
             Exit Sub
         End If
 
+        ans = cFileExpander(path)
+
+        ''If File extension is .tsc (XML format),
+        If ans = "tsc" Or ans = "xml" Then
+            ' For tsc and xml extensions the file is closed before any line is read and gImport is
+            ' not called, and an occupied store is not asked about. rnum is still 0 here.
+            FileClose(ifn)
+            CommonMessage.Text = "読み込まれた訳語エントリ数　：　" & rnum
+            Exit Sub
+        End If
+
         ' When clsDepositKeeper(depo) is True, the user chooses: Cancel leaves the store alone, No
         ' keeps its entries and passes AcceptInitialRecord False to gImport, and Yes discards
-        ' every entry and marks ChangeStatus "*". A tsc or xml file, which is not imported below,
-        ' is not asked about.
-        If clsDepositKeeper(depo) = True And Not (cFileExpander(path) = "tsc" Or cFileExpander(path) = "xml") Then
+        ' every entry and marks ChangeStatus "*".
+        If clsDepositKeeper(depo) = True Then
 
             ans = "この訳語倉庫は他の訳語集で使用中です。すべてを削除して新しい訳語集ファイルの内容に置き換えますか。" & vbCrLf & vbCrLf & "(「いいえ」をクリックすると訳語エントリだけを読み込んで現在の訳語倉庫に追加します。)"
             ttl = "訳語集ファイルの置き換え"
@@ -56,17 +66,6 @@ Partial Public Class FrmMain
                     clsDepositKeeper.Deposit(depo).ChangeStatus = "*"
                     AcceptInitialRecord = True
             End Select
-        End If
-
-        ans = cFileExpander(path)
-
-        ''If File extension is .tsc (XML format),
-        If ans = "tsc" Or ans = "xml" Then
-            ' For tsc and xml extensions the file is closed before any line is read and gImport is
-            ' not called. rnum is still 0 here.
-            FileClose(ifn)
-            CommonMessage.Text = "読み込まれた訳語エントリ数　：　" & rnum
-            Exit Sub
         End If
 
         ' The first line is read only to detect a header such as ";;xTerminology/TAB". Split on
