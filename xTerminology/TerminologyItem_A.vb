@@ -68,6 +68,13 @@ Imports System.ComponentModel
         Stat1 = v(21) : Stat2 = v(22) : Stat3 = v(23) : Stat4 = v(24) : Stat5 = v(25)
     End Sub
 
+    ''' <summary>26 項目を New(mode, fields) の fields と同じスロット順で返す</summary>
+    Friend Function Slots() As String()
+        Return New String() {Eword, part, Jword, Abbreviation, Level, Letter, Flection1, Flection2, Flection3, Flection4,
+            Original, TermClass, Example, Pattern, Priority, AnotherForm, Particle1, Particle2,
+            Meaning1, Meaning2, Meaning3, Stat1, Stat2, Stat3, Stat4, Stat5}
+    End Function
+
     ''' <summary>グリッドに表示する唯一の列</summary>
     Public ReadOnly Property Term() As String
         Get

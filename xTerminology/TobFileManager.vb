@@ -48,10 +48,7 @@ Public Class TobFileManager
 
     ''' <summary>訳語エントリを1件書く。戻り値：書いたエントリ数</summary>
     Public Function gAdd(ByVal ent As TerminologyItem_A) As Integer
-        For Each s As String In {ent.Eword, ent.part, ent.Jword, ent.Abbreviation, ent.Level, ent.Letter,
-                ent.Flection1, ent.Flection2, ent.Flection3, ent.Flection4, ent.Original, ent.TermClass, ent.Example, ent.Pattern,
-                ent.Priority, ent.AnotherForm, ent.Particle1, ent.Particle2, ent.Meaning1, ent.Meaning2, ent.Meaning3,
-                ent.Stat1, ent.Stat2, ent.Stat3, ent.Stat4, ent.Stat5}
+        For Each s As String In ent.Slots()
             m_Writer.Write(s & "")
         Next
         m_Count += 1

@@ -119,10 +119,8 @@ Public Class XmlDocument
             w.WriteEndElement()
             w.WriteStartElement("Terms", NS)
             For i As Integer = 0 To items.Count - 1
-                Dim e As TerminologyItem_A = items(i)
-                Dim v() As String = {e.Eword, e.Jword, e.part, e.Abbreviation, e.Level, e.Letter,
-                    e.Flection1, e.Flection2, e.Flection3, e.Flection4, e.Original, e.TermClass, e.Example, e.Pattern, e.Priority,
-                    e.AnotherForm, e.Particle1, e.Particle2, e.Meaning1, e.Meaning2, e.Meaning3, e.Stat1, e.Stat2, e.Stat3, e.Stat4, e.Stat5}
+                Dim v() As String = CType(items(i), TerminologyItem_A).Slots()
+                Dim p As String = v(1) : v(1) = v(2) : v(2) = p      ' スロット順 → ファイル順
                 w.WriteStartElement("Term", NS)
                 For k As Integer = 0 To 25
                     Dim s As String = sClean(v(k))
