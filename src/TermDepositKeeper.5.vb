@@ -336,9 +336,39 @@ Partial Public Class TermDepositKeeper
     End Sub
 
     Private Sub sSiriarize(ByVal depo As Integer, ByVal p As String, ByVal lc As Boolean)
+        ' The program name (with the trial marker whenever lc is False, as in the XML file), the
+        ' glossary properties and the entries are written as one serialized object array.
+        Dim PrNV As String = uiForm.ProgramName + " " + uiForm.CurrentVersion
+        If Not lc Then PrNV += "【試用版】"
+        Using fs As New IO.FileStream(p, IO.FileMode.Create)
+            Call New BinaryFormatter().Serialize(fs, New Object() {PrNV, TermDeposit(depo).Label, TermDeposit(depo).TerminologyItems})
+        End Using
+        TermDeposit(depo).ChangeStatus = ""
     End Sub
 
     Private Function sDesiriarize(ByVal depo As Integer, ByVal fname As String, ByVal fmt As Integer, ByVal op As Boolean) As Integer
+        ' Reads what sSiriarize wrote, as sReadXMLSource reads a glossary file: -1 for a file that
+        ' is not such an array, -2 when an entry is refused, otherwise the number of entries read.
+        Dim stored() As Object
+        Try
+            Using fs As New IO.FileStream(fname, IO.FileMode.Open, IO.FileAccess.Read)
+                stored = CType(New BinaryFormatter().Deserialize(fs), Object())
+            End Using
+        Catch
+            Return -1
+        End Try
+        For Each ent As TerminologyItem_A In stored(2)
+            If gAdd(depo, ent) = -1 Then Return -2
+        Next
+        If op Then
+            TermDeposit(depo).Label = stored(1)
+            TermDeposit(depo).Format = fmt
+            TermDeposit(depo).ChangeStatus = ""
+        Else
+            TermDeposit(depo).ChangeStatus = "*"
+            TermDeposit(depo).TerminologyItems.Sort()
+        End If
+        TermDeposit(depo).Full = "R" : Return stored(2).Count
     End Function
 
     Private Sub sPutMessage(ByVal msg As String)

@@ -916,7 +916,7 @@ Partial Public Class TermDepositKeeper
     ' ------------------------------------------------------------------------------------
     '   gLoadXMLSource()  --Called by ModuleMain.vb 
     ' 
-    '       Calls   : sReadXMLSource
+    '       Calls   : sReadXMLSource (sDesiriarize for a .twh file)
     '                 sGenerateKeyTable
     '                 sPutMessage
     '       Called  : ModuleMain.vb
@@ -968,7 +968,11 @@ Partial Public Class TermDepositKeeper
             TermDeposit(depo).DepositDataGrid.DataSource = Nothing
 
             sPutMessage("XMLソース解析中")
-            ret = sReadXMLSource(depo, fname, 1, change)
+            If cFileExpander(fname) = "twh" Then
+                ret = sDesiriarize(depo, fname, 1, change)
+            Else
+                ret = sReadXMLSource(depo, fname, 1, change)
+            End If
 
             ' The key table is rebuilt for any non-negative result. The grid is rebound only when
             ' at least one entry was read.

@@ -289,6 +289,34 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
+    Public Sub J14_SavedAsTwh_ReadsBackWithTheSameEntriesAndProperties_AndAnOverwriteKeepsTheEdit()
+        Dim n As Integer = NewStore(Sample("s.tsc"))
+        Dim x As String = Path.Combine(dir, "x.twh")
+        Store(n).Label.History = "履歴"
+        Dim kept As String = Entries(n)
+        clsDepositKeeper.gSaveAS(n, x)
+        Assert.True(File.Exists(x))
+        Program.CloseStore(n)
+        n = NewStore(x)
+        Assert.Equal(kept, Entries(n))
+        Assert.Equal({"テスト用語集", "履歴"}, {Store(n).Label.GlossaryName, Store(n).Label.History})
+        Assert.Equal("", Store(n).ChangeStatus)
+        Store(n).Label.Publisher = "出版社"
+        clsDepositKeeper.Deposit(n).ChangeStatus = "*"
+        SelectRow(n)
+        Using New Dialogs(DialogResult.Yes)
+            Click("SaveSource_Click")
+        End Using
+        Program.CloseStore(n)
+        n = NewStore(x)
+        Assert.Equal("出版社", Store(n).Label.Publisher)
+        Assert.Equal(kept, Entries(n))
+        ' a .twh file that sSiriarize did not write is not read
+        File.Copy(Path.Combine(dir, "s.tsc"), Path.Combine(dir, "g.twh"))
+        Assert.Equal(-1, clsDepositKeeper.gLoadXMLSource(NewStore(), Path.Combine(dir, "g.twh")))
+    End Sub
+
+    <Fact>
     Public Sub J19_PropertiesShowTheStore_AndOKKeepsTheEdits()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim shown As String = ""

@@ -1,5 +1,5 @@
 ''' <summary>訳語集プロパティ</summary>
-Public Class DicLabel
+<Serializable()> Public Class DicLabel
     Public GlossaryName As String = ""
     Public OriginalDocument As String = ""
     Public ApplicationField As String = ""
