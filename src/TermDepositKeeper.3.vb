@@ -155,15 +155,15 @@ Partial Public Class TermDepositKeeper
                     ' gives 3, and each extra consecutive space adds one.
                     ConfWordCount = strMaxMatch.Split(" ").Length   'count temporal conf entry words 'V2.5.03
                     ' When EntrySelect is 1, confirmed entries come from every listed deposit.
-                    ' Otherwise they come only from deposit(0).
+                    ' Otherwise they come only from the deposit of the longest hit (hitpos).
                     If clsConfirmOption.EntrySelect = 1 Then
                         'matching any'
                         nc = 0
                         nw = deposit.Length - 1
                     Else
                         'and searching'
-                        nc = 0
-                        nw = 0
+                        nc = Array.IndexOf(deposit, hitpos)
+                        nw = nc
                     End If
                     For idx_of_deposit = nc To nw
                         hitDeposit = deposit(idx_of_deposit)

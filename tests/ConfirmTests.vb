@@ -268,8 +268,8 @@ Public Class ConfirmTests
     End Sub
 
     ''' <summary>
-    ''' 優先順位 (▲): the first ticked store marks blue and, with EntrySelect 0, is the only one listed; EntrySelect 1
-    ''' lists every store's entry, numbered; EntryMerge 1 merges them.
+    ''' 優先順位 (▲): the first ticked store marks blue and, with EntrySelect 0, each hit lists the entry of the first
+    ''' store holding its longest match; EntrySelect 1 lists every store's entry, numbered; EntryMerge 1 merges them.
     ''' </summary>
     <Fact>
     Public Sub PriorityOrder_EntrySelect_AndMerge()
@@ -283,7 +283,8 @@ Public Class ConfirmTests
             main.DepositCheckedList.SelectedIndex = Row(main, b)
             Program.Invoke(main, "ConfUpward_Click", main, EventArgs.Empty)
             Check(main, "A disk and a hard disk.")
-            Assert.Equal("disk  noun/[disks]　円板/#" & b + 1 & "：　第二", Lines(main))
+            Assert.Equal("disk  noun/[disks]　円板/#" & b + 1 & "：　第二/" &
+                         "hard disk (HD)  noun/[hard disks]　ハードディスク | 固定ディスク/#" & a + 1 & "：　第一", Lines(main))
             Assert.Equal("disk Blue", Mark(main, 2, 4))
             clsConfirmOption.EntrySelect = 1
             Check(main, "A disk and a hard disk.")
