@@ -333,8 +333,8 @@ Partial Public Class FrmMain
         Try
             ' The search key is wrapped in double quotes. For example, RetKey "term base" is sent
             ' as "term base" with the quotes included. An empty box sends just the two quote
-            ' characters.
-            Dim key As String = """" + RetKey.Text + """"
+            ' characters. Quotes already around the key (a selection puts them) are trimmed first.
+            Dim key As String = """" + RetKey.Text.Trim(""""c) + """"
             clsWebAccess.gAccessInternet(key, "Yahoo!検索")
 
             WebPage.Focus()

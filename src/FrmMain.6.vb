@@ -206,7 +206,7 @@ Partial Public Class FrmMain
 
 
     Private Sub RetKey_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RetKey.TextChanged
-        Braws.ToolTipText = """" & RetKey.Text & """" & "の用例をYahooで検索します"
+        Braws.ToolTipText = """" & RetKey.Text.Trim(""""c) & """" & "の用例をYahooで検索します"
     End Sub
 
 

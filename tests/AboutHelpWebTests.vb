@@ -55,14 +55,19 @@ Public Class AboutHelpWebTests
         ' A right click reaches the box as WM_CONTEXTMENU, which opens the menu on it.
         Dim rightClick As Message = Message.Create(main.SourceText.Handle, &H7B, main.SourceText.Handle, New IntPtr(-1))
         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main.SourceText, {rightClick})
-        Dim key As String = ""
+        Dim key As String = "", tip As String = ""
+        Dim url As String = "http://search.yahoo.co.jp/search?p=%22hard%20disk%22&search.x=1&fr=top_ga1_sa&tid=top_ga1_sa&ei=UTF-8&aq=-1&oq=%22hard%20disk%22"
         Try
-            Assert.Equal({"http://search.yahoo.co.jp/search?p=%22hard%20disk%22&search.x=1&fr=top_ga1_sa&tid=top_ga1_sa&ei=UTF-8&aq=-1&oq=%22hard%20disk%22"},
+            ' Web検索 then searches the quoted key in RetKey with one pair of quotes too.
+            Assert.Equal({url, url},
                          Navigated(main, Sub()
                                              Program.Invoke(main, "cMenu1_Click", main.cMenu1, EventArgs.Empty)
                                              key = main.RetKey.Text
+                                             tip = main.Braws.ToolTipText
+                                             Program.Invoke(main, "Braws_Click", Nothing, EventArgs.Empty)
                                          End Sub))
             Assert.Equal("""hard disk""", key)
+            Assert.Equal("""hard disk""の用例をYahooで検索します", tip)
         Finally
             main.SharedContextMenu.Close()
             main.SourceText.Text = ""
