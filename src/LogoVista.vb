@@ -437,11 +437,13 @@ Public Class Logovista
         Next
 
         ' After a loop with no match, ix equals nPattern. Unmatched parts, including an empty one,
-        ' set flag 1; "VERB" is not flagged.
+        ' set flag 1; "VERB" (a verb written with no pattern) is not flagged and reads as a verb.
         If ix = nPattern AndAlso pool(2) <> "VERB" Then
             Mid(LvErr, 1, 1) = "1"
             wokstr(1) = ""
             wokstr(13) = ""
+        ElseIf ix = nPattern Then
+            wokstr(1) = "VERB"
         End If
 
         wokstr(3) = ""                '語幹(Stem 1-3)

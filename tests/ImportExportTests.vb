@@ -115,26 +115,29 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ''' <summary>LogoVista: one line per translation, so each piece comes back as an entry of its own.</summary>
+    ''' <summary>LogoVista: one line per translation, so each piece comes back as an entry of its own; a verb with no
+    ''' pattern (written as VERB) comes back a verb.</summary>
     <Fact>
     Public Sub LogoVista_ImportsBackOneEntryPerTranslation()
         Dim main As FrmMain = Program.Main()
         Dim file As String = Path.Combine(Program.Scratch(), "lv.txt")
         Try
             Fill()
-            Assert.Equal(3, clsDepositKeeper.gExport(0, file, 7, clsRegistry.XTSM))
+            clsDepositKeeper.gAdd(0, New TerminologyItem_A(0, {"run", "VERB", "走る"}))
+            Assert.Equal(4, clsDepositKeeper.gExport(0, file, 7, clsRegistry.XTSM))
             Assert.Equal(";;LVEJ User Dictionary Text File Format version A.1", IO.File.ReadAllLines(file)(0))
 
             Clear()
             Assert.Equal("", Import(file))
-            Assert.Equal("読み込まれた訳語エントリ数　：　4", main.CommonMessage.Text)
-            Assert.Equal(4, clsDepositKeeper.Deposit(0).DepositDataGrid.Rows.Count)
+            Assert.Equal("読み込まれた訳語エントリ数　：　5", main.CommonMessage.Text)
+            Assert.Equal(5, clsDepositKeeper.Deposit(0).DepositDataGrid.Rows.Count)
             Dim x As String = New String("x"c, 27), mask As String = "@" & New String("x"c, 26)
             Assert.Equal(New String() {
                 "apple¦NOUN¦りんご¦¦¦¦apples¦¦¦¦¦¦¦¦P¦aple¦¦¦" & mask & "¦" & x & "¦" & x,
                 "apple¦NOUN¦林檎¦¦¦¦apples¦¦¦¦¦¦¦¦P¦aple¦¦¦" & mask & "¦" & x & "¦" & x,
                 "box, large¦NOUN¦大箱¦¦¦¦boxes, large¦¦¦¦¦¦¦¦¦¦¦¦" & x & "¦" & x & "¦" & x,
-                "give¦VERB¦与える¦¦¦¦gives¦gave¦given¦giving¦¦¦¦VT_prep¦A¦¦に¦を¦" & x & "¦" & mask & "¦" & x}, Entries())
+                "give¦VERB¦与える¦¦¦¦gives¦gave¦given¦giving¦¦¦¦VT_prep¦A¦¦に¦を¦" & x & "¦" & mask & "¦" & x,
+                "run¦VERB¦走る¦¦¦¦¦¦¦¦¦¦¦¦¦¦¦¦" & x & "¦" & x & "¦" & x}, Entries())
         Finally
             Clear()
         End Try
