@@ -362,7 +362,7 @@ Partial Public Class TermDepositKeeper
             '逆変換用のエントリを複製
             o(k) = ent.Clone
 
-            o(k).Jword = ss(k)
+            o(k).Jword = Trim(ss(k))
 
         Next
 

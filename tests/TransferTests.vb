@@ -51,7 +51,7 @@ Public Class TransferTests
 
     ''' <summary>"part:Jword" of each entry of the store, sorted (the order of equal 原語 is free).</summary>
     Private Shared Function PartJword(ByVal depo As Integer) As String
-        Return String.Join(",", Items(depo).Select(Function(x) x.part & ":" & Trim(x.Jword)).OrderBy(Function(x) x, StringComparer.Ordinal))
+        Return String.Join(",", Items(depo).Select(Function(x) x.part & ":" & x.Jword).OrderBy(Function(x) x, StringComparer.Ordinal))
     End Function
 
     ''' <summary>移送開始 as the button does it; the replies answer 移送方法の確認 and 移送結果.</summary>
