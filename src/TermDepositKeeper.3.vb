@@ -39,7 +39,7 @@ Partial Public Class TermDepositKeeper
         End With
         TermDeposit(depo).DepositDataGrid.DataSource = TermDeposit(depo).TerminologyItems '2013.06.24 一旦nothingにしないとOLE例外'
         TermDeposit(depo).TopTermID = 0
-        EventDisabled = True
+        EventDisabled = False
     End Sub
     ''' <summary>
     ''' Returns Nothing for an index outside 0..Count-1 instead of throwing. Otherwise it returns

@@ -205,18 +205,21 @@ Public Class GlossaryFileTests
         Assert.Equal("", Store(n).ChangeStatus)
     End Sub
 
+    ''' <summary>Read over an occupied store with はい (replace): the store is emptied, and the store list still selects.</summary>
     <Fact>
     Public Sub J12_AFileThatIsNoGlossary_IsNotRead()
-        Dim n As Integer = NewStore()
+        Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim file As String = Path.Combine(dir, "memo.txt")
         System.IO.File.WriteAllText(file, "apple" & vbTab & "りんご")
         SelectRow(n)
         Dim said As List(Of String) = StatusLines()
-        Using New Dialogs(Program.ChooseFile(file))
+        Using New Dialogs(Program.ChooseFile(file), DialogResult.Yes)
             Click("mnuReadSource_Click")
         End Using
         Assert.Contains("XML文書の解析でエラーが発見されたため訳語集は読み込まれませんでした。", said)
         Assert.Equal(0, Store(n).TerminologyItems.Count)
+        SelectRow(0)
+        Assert.Equal(0, clsDepositKeeper.CurrentDeposit)
     End Sub
 
     <Fact>
