@@ -41,6 +41,10 @@ Partial Public Class FrmMain
             clsListTransferSecondary.gInit(Me, TransferSecondaryList, S_ScrollBar)
             clsRetrieve.gInit(clsDepositKeeper, Me)
             clsWebAccess.gInit(Me)
+            ' As for the 先頭文字 boxes (P_ToolStrip_SizeChanged), Mono needs the designer's width of
+            ' the search key box on its TextBox.
+            RetKey.TextBox.MaximumSize = New Size(239, 0)
+            RetKey.TextBox.MinimumSize = RetKey.TextBox.MaximumSize
             Call sRestoreMySettings()
             Me.StartPosition = FormStartPosition.CenterScreen
             MyDirectory = cExtractPath(System.Reflection.Assembly.GetExecutingAssembly.Location)

@@ -72,6 +72,10 @@ Partial Public Class FrmMain
             RTemp = HLimit
         End If
         P_Capital.Width = RTemp
+        ' Mono's strip lays the box out at its TextBox's preferred size (the width of its text), so
+        ' the TextBox is held to the width: maximum first, so that a narrower width can shrink it.
+        P_Capital.TextBox.MaximumSize = New Size(RTemp, 0)
+        P_Capital.TextBox.MinimumSize = P_Capital.TextBox.MaximumSize
     End Sub
     Private Sub S_ToolStrip_SizeChanged(sender As Object, e As EventArgs) Handles S_ToolStrip.SizeChanged
         Dim Max As Integer = S_ToolStrip.Size.Width
@@ -89,6 +93,8 @@ Partial Public Class FrmMain
             RTemp = HLimit
         End If
         S_Capital.Width = RTemp
+        S_Capital.TextBox.MaximumSize = New Size(RTemp, 0)
+        S_Capital.TextBox.MinimumSize = S_Capital.TextBox.MaximumSize
     End Sub
 
     ''' <summary>
