@@ -391,7 +391,8 @@ Partial Public Class FrmMain
         DepositTermListScroll.Focus()
     End Sub
     Private Sub DepositTermListScroll_MouseWheel(sender As Object, e As MouseEventArgs) Handles DepositTermListScroll.MouseWheel
-
+        ' The hover above gives the wheel to the scroll bar, which on Mono does not scroll by itself.
+        DepositTermList_MouseWheel(sender, e)
     End Sub
     Private Sub DepositTermListScroll_Scroll(sender As Object, e As ScrollEventArgs) Handles DepositTermListScroll.Scroll
 

@@ -132,13 +132,9 @@ Public Class ListContents
                 BufferPointer += MyScrollBar.LargeChange
             Case ScrollEventType.SmallIncrement
                 BufferPointer += MyScrollBar.SmallChange
-            ' Dragging the thumb moves one entry per event, whatever the distance dragged.
+            ' Dragging the thumb shows the thumb's entry (Mono's events carry OldValue -1).
             Case ScrollEventType.ThumbTrack
-                If newv > oldv Then
-                    BufferPointer += 1
-                ElseIf newv < oldv Then
-                    BufferPointer -= 1
-                End If
+                BufferPointer = newv
             Case ScrollEventType.ThumbPosition, ScrollEventType.First, ScrollEventType.Last, ScrollEventType.EndScroll
                 Exit Sub
         End Select
@@ -161,6 +157,10 @@ Public Class ListContents
 
         ' A pointer past the loaded entries is pulled back to the last one without scrolling.
         If BufferPointer < ListPositionIndex.Length Then
+            ' Mono's ScrollToCaret scrolls only until the caret is in view; coming up from the end
+            ' of the text, it stops with the held entry as the top line.
+            MyPanel.SelectionStart = MyPanel.TextLength
+            MyPanel.ScrollToCaret()
             MyPanel.SelectionStart = ListPositionIndex(BufferPointer)
             MyPanel.ScrollToCaret()
         Else
