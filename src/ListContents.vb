@@ -265,6 +265,9 @@ Public Class ListContents
             .SelectionStart = 0
             .SelectionLength = .Text.Length
             .SelectionFont = New Font(MyFontType, sGetFontSize(clsListOption.FontSize), MyFontStyle)
+            ' Mono lays the control's Font over all text when the handle is made (the tab's first
+            ' showing), so the Font takes the size too.
+            .Font = .SelectionFont
             .SelectionLength = 0
         End With
     End Sub

@@ -20,6 +20,7 @@ Public Class OptionTests
 
     <Fact>
     Public Sub OkFromTheMenuAppliesTheOptionsAtOnce()
+        Program.Restart() ' the 訳語一覧表 tab not yet shown
         Dim page As Integer = -1
         Show("mnu_ConfirmOption_Click", Function(o)
                                              page = o.OptionTabControl.SelectedIndex
@@ -34,6 +35,8 @@ Public Class OptionTests
         Assert.Equal(1S, clsConfirmOption.ListingOrder)
         Assert.Equal(1S, clsTransferOption.TransferUnit)
         Dim list As RichTextBox = Program.Main().DepositTermList
+        Program.Main().MainTab.SelectedIndex = 1
+        Application.DoEvents()
         list.SelectionStart = list.Text.TrimEnd().Length - 1
         Assert.Equal(18.0F, list.SelectionFont.SizeInPoints)
     End Sub
