@@ -610,14 +610,24 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
+    Private SourceSelection As String = ""    ' the selection at the last MouseUp in SourceText
+
+    Private Sub SourceText_MouseUp(sender As Object, e As MouseEventArgs) Handles SourceText.MouseUp
+        SourceSelection = SourceText.SelectedText
+    End Sub
+
     Private Sub SourceText_MouseDown(sender As Object, e As MouseEventArgs) Handles SourceText.MouseDown
         Dim Pos As Point
 
         Dim Temp As String
 
         ' The selection is read before the click can change it. Any left press while text is
-        ' selected therefore starts a drag, wherever it lands.
+        ' selected therefore starts a drag, wherever it lands. Mono has cleared a selection made by
+        ' dragging before this runs, or has selected the double-clicked word already, so then the
+        ' one kept at the last MouseUp counts, once.
         Temp = SourceText.SelectedText
+        If Temp.Length = 0 OrElse e.Clicks > 1 Then Temp = SourceSelection
+        SourceSelection = ""
         CommonMessage.Text = ""
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
