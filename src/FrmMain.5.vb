@@ -72,6 +72,10 @@ Partial Public Class FrmMain
             RTemp = HLimit
         End If
         P_Capital.Width = RTemp
+        ' Mono's strip lays the box out at its TextBox's preferred size (the width of its text), so
+        ' the TextBox is held to the width: maximum first, so that a narrower width can shrink it.
+        P_Capital.TextBox.MaximumSize = New Size(RTemp, 0)
+        P_Capital.TextBox.MinimumSize = P_Capital.TextBox.MaximumSize
     End Sub
     Private Sub S_ToolStrip_SizeChanged(sender As Object, e As EventArgs) Handles S_ToolStrip.SizeChanged
         Dim Max As Integer = S_ToolStrip.Size.Width
@@ -89,6 +93,8 @@ Partial Public Class FrmMain
             RTemp = HLimit
         End If
         S_Capital.Width = RTemp
+        S_Capital.TextBox.MaximumSize = New Size(RTemp, 0)
+        S_Capital.TextBox.MinimumSize = S_Capital.TextBox.MaximumSize
     End Sub
 
     ''' <summary>
@@ -385,7 +391,8 @@ Partial Public Class FrmMain
         DepositTermListScroll.Focus()
     End Sub
     Private Sub DepositTermListScroll_MouseWheel(sender As Object, e As MouseEventArgs) Handles DepositTermListScroll.MouseWheel
-
+        ' The hover above gives the wheel to the scroll bar, which on Mono does not scroll by itself.
+        DepositTermList_MouseWheel(sender, e)
     End Sub
     Private Sub DepositTermListScroll_Scroll(sender As Object, e As ScrollEventArgs) Handles DepositTermListScroll.Scroll
 
@@ -603,14 +610,24 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
+    Private SourceSelection As String = ""    ' the selection at the last MouseUp in SourceText
+
+    Private Sub SourceText_MouseUp(sender As Object, e As MouseEventArgs) Handles SourceText.MouseUp
+        SourceSelection = SourceText.SelectedText
+    End Sub
+
     Private Sub SourceText_MouseDown(sender As Object, e As MouseEventArgs) Handles SourceText.MouseDown
         Dim Pos As Point
 
         Dim Temp As String
 
         ' The selection is read before the click can change it. Any left press while text is
-        ' selected therefore starts a drag, wherever it lands.
+        ' selected therefore starts a drag, wherever it lands. Mono has cleared a selection made by
+        ' dragging before this runs, or has selected the double-clicked word already, so then the
+        ' one kept at the last MouseUp counts, once.
         Temp = SourceText.SelectedText
+        If Temp.Length = 0 OrElse e.Clicks > 1 Then Temp = SourceSelection
+        SourceSelection = ""
         CommonMessage.Text = ""
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
