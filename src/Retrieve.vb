@@ -305,12 +305,9 @@ Public Class Retrieve
                 BufferPointer += MyScrollBar.LargeChange
             Case ScrollEventType.SmallIncrement
                 BufferPointer += MyScrollBar.SmallChange
+            ' Dragging the thumb shows the thumb's entry (Mono's events carry OldValue -1).
             Case ScrollEventType.ThumbTrack
-                If newv > oldv Then
-                    BufferPointer += 1
-                ElseIf newv < oldv Then
-                    BufferPointer -= 1
-                End If
+                BufferPointer = newv
             Case ScrollEventType.ThumbPosition, ScrollEventType.First, ScrollEventType.Last, ScrollEventType.EndScroll
                 Exit Sub
         End Select
@@ -330,6 +327,10 @@ Public Class Retrieve
         End If
 
         If BufferPointer < ListPositionIndex.Length Then
+            ' As in ListContents: Mono's ScrollToCaret stops once the caret is in view, so coming
+            ' up from the end of the text makes the held entry the top line.
+            MyPanel.SelectionStart = MyPanel.TextLength
+            MyPanel.ScrollToCaret()
             MyPanel.SelectionStart = ListPositionIndex(BufferPointer)
             MyPanel.ScrollToCaret()
         Else
