@@ -264,10 +264,11 @@ Public Class ListContents
         With MyPanel
             .SelectionStart = 0
             .SelectionLength = .Text.Length
-            .SelectionFont = New Font(MyFontType, sGetFontSize(clsListOption.FontSize), MyFontStyle)
             ' Mono lays the control's Font over all text when the handle is made (the tab's first
-            ' showing), so the Font takes the size too.
-            .Font = .SelectionFont
+            ' showing), so the Font takes the size too. The text takes that same Font, as Mono's
+            ' SelectionFont reads Nothing back over runs of other fonts, such as detected links.
+            .Font = New Font(MyFontType, sGetFontSize(clsListOption.FontSize), MyFontStyle)
+            .SelectionFont = .Font
             .SelectionLength = 0
         End With
     End Sub

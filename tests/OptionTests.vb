@@ -21,6 +21,9 @@ Public Class OptionTests
     <Fact>
     Public Sub OkFromTheMenuAppliesTheOptionsAtOnce()
         Program.Restart() ' the 訳語一覧表 tab not yet shown
+        ' links in 用例, which the list shows as runs of their own
+        clsDepositKeeper.gAdd(0, New TerminologyItem_A(0, {"hard disk", "", "ハードディスク", "", "", "", "", "", "", "", "", "", "see http://example.org/hd"}))
+        clsDepositKeeper.gAdd(0, New TerminologyItem_A(0, {"run", "", "走る", "", "", "", "", "", "", "", "", "", "https://example.com/run?x=1"}))
         Dim page As Integer = -1
         Show("mnu_ConfirmOption_Click", Function(o)
                                              page = o.OptionTabControl.SelectedIndex
@@ -39,6 +42,15 @@ Public Class OptionTests
         Application.DoEvents()
         list.SelectionStart = list.Text.TrimEnd().Length - 1
         Assert.Equal(18.0F, list.SelectionFont.SizeInPoints)
+        Show("ListOptionButton_Click", Function(o) ' the list shown
+                                           o.OptCharSmall.Checked = True
+                                           o.OK_Button.PerformClick()
+                                           Return DialogResult.OK
+                                       End Function)
+        list.SelectionStart = list.Text.TrimEnd().Length - 1
+        Assert.Equal(10.0F, list.SelectionFont.SizeInPoints)
+        clsDepositKeeper.gDiscardAllEntries(0, True)
+        clsDepositKeeper.Deposit(0).ChangeStatus = ""
     End Sub
 
     <Fact>
