@@ -44,7 +44,7 @@ Partial Public Class TermDepositKeeper
             svMethod = "入れ替え保存"
         End If
         For idx = 0 To tbl.Length - 1
-            entry = tbl(idx).OriginalEntry
+            entry = tbl(idx).OriginalEntry.Clone()           ' a copy: the checked store keeps its own entry
             ' A result other than -1 is the index of the matching entry in the target deposit;
             ' Cases 2 and 3 use it as that index.
             errNum = gIsDuplicatedEntry(depo, 4, entry, Nothing)
@@ -142,8 +142,9 @@ Partial Public Class TermDepositKeeper
         End With
         sPutMessage("保存中")
         For i = 0 To idxtbl.Length - 1
-            ' idxtbl holds indexes into the source deposit's list.
-            entry = TermDeposit(depofrom).TerminologyItems.Item(idxtbl(i))
+            ' idxtbl holds indexes into the source deposit's list. A copy is saved, as gInsert gives
+            ' the entry the target's ID and the source keeps its own.
+            entry = TermDeposit(depofrom).TerminologyItems.Item(idxtbl(i)).Clone()
             errNum = gIsDuplicatedEntry(depoto, 4, entry, Nothing)
             If errNum <> -1 Then
                 Select Case duplicate

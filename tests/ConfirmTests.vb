@@ -136,6 +136,7 @@ Public Class ConfirmTests
             Assert.Contains("保存方法：　　　　　　　　入れ替え保存" & vbCrLf & "保存先保存前：　　　　　　0" & vbCrLf & "　　　保存後：　　　　　　3",
                             Save(main, t, True, 0))
             Assert.Equal({"drive", "hard disk", "run"}, Words(t))
+            Assert.False(clsDepositKeeper.Deposit(a).TerminologyItems.Contains(clsDepositKeeper.Deposit(t).TerminologyItems(0)))   ' a copy
             Assert.Equal("*", clsDepositKeeper.Deposit(t).ChangeStatus)
         Finally
             Close(main, a, t)

@@ -69,6 +69,7 @@ Public Class RetrieveTests
         Assert.Equal("注意！　この訳語倉庫には現在1個の訳語エントリが登録されています。", warning)
         Assert.True(replaceFirst)
         Assert.Equal("disk,hard disk", Ewords(t))
+        Assert.False(clsDepositKeeper.Deposit(s).TerminologyItems.Contains(clsDepositKeeper.Deposit(t).TerminologyItems(0)))   ' a copy
         Assert.Equal("*", clsDepositKeeper.Deposit(t).ChangeStatus)
     End Sub
 
