@@ -959,6 +959,7 @@ Partial Public Class TermDepositKeeper
             End If
 
             'access path set here
+            Dim oldName As String = TermDeposit(depo).FileName, oldPath As String = TermDeposit(depo).FilePath
             TermDeposit(depo).FileName = cExtractFileName(fname)
             TermDeposit(depo).FilePath = cExtractPath(fname)
 
@@ -974,19 +975,23 @@ Partial Public Class TermDepositKeeper
                 ret = sReadXMLSource(depo, fname, 1, change)
             End If
 
-            ' The key table is rebuilt for any non-negative result. The grid is rebound only when
-            ' at least one entry was read.
+            ' The key table is rebuilt for any non-negative result. The grid is rebound whenever
+            ' the deposit holds entries, read or kept from before (an append, or a failed read).
             If ret >= 0 Then
                 ' A table for PP
                 sGenerateKeyTable(depo)
 
-                If ret > 0 Then
+                If TermDeposit(depo).TerminologyItems.Count > 0 Then
                     TermDeposit(depo).DepositDataGrid.DataSource = TermDeposit(depo).TerminologyItems
                 End If
 
                 gRefleshDepositList()
 
-            ElseIf ret <> -1 Then
+            ElseIf ret = -1 Then
+                ' Nothing was read: the deposit keeps its file name and shows its entries again.
+                TermDeposit(depo).FileName = oldName : TermDeposit(depo).FilePath = oldPath
+                If TermDeposit(depo).TerminologyItems.Count > 0 Then TermDeposit(depo).DepositDataGrid.DataSource = TermDeposit(depo).TerminologyItems
+            Else
                 ' -2 is the whole-load cancel. The deposit goes back to an empty working deposit
                 ' with no path or status.
                 If ret = -2 Then ' Checking for handling 'Cancel' the entire load.

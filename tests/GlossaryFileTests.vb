@@ -197,6 +197,15 @@ Public Class GlossaryFileTests
         Assert.Equal("zebra", CType(Store(n).TerminologyItems(5), TerminologyItem_A).Eword)
         Assert.Equal("残す", Store(n).Label.GlossaryName)
         Assert.Equal("*", Store(n).ChangeStatus)
+        Dim memo As String = Path.Combine(dir, "memo.txt")
+        System.IO.File.WriteAllText(memo, "apple" & vbTab & "りんご")
+        For Each f As String In {Program.WriteGlossary(Path.Combine(dir, "e.tsc"), "", ""), memo}   ' no entries; no glossary
+            Using New Dialogs(Program.ChooseFile(f), DialogResult.No)
+                Click("ReadSource_Click")
+            End Using
+            Assert.Same(Store(n).TerminologyItems, Store(n).DepositDataGrid.DataSource)
+            Assert.Equal("e.tsc", Store(n).FileName)
+        Next
         Using New Dialogs(Program.ChooseFile(other), DialogResult.Yes)
             Click("ReadSource_Click")
         End Using
