@@ -94,6 +94,7 @@ Partial Public Class TermDepositKeeper
             retCode = clsXmlDocument.gReadSourceFile(Me, depo, fname, uiCommonProgressBar)
         Catch
             VB.MsgBox(fname & "は不正な訳語集ファイルです。", MsgBoxStyle.OkOnly, "訳語集ファイル・エラー")
+            retCode = -1
         End Try
         ' A negative code is passed back before any deposit field is touched.
         If retCode < 0 Then
