@@ -601,6 +601,9 @@ Partial Public Class TermDepositKeeper
 
             currRowIndex = TermDeposit(ptrCurrentDepot).DepositDataGrid.CurrentRow.Index
 
+            ' The reselection is for the source grid only, and only when a row was left in it; any
+            ' other selection ends it and is handled as usual.
+            If ptrCurrentDepot <> DropSource OrElse DropSourceIndex = -1 Then DDflag = False
             If DDflag Then
                 DDflag = False
                 '2015.07.31追記

@@ -364,6 +364,17 @@ Public Class BenchTests
             Drop(s, CType(Item(p, 1).Clone(), TerminologyItem_A), 4)
         End Using
         Assert.True(clsDepositKeeper.ShiftKeyState)
+        ' What the source leaves when the move took its last entry: its grid's next selection is to reselect
+        ' row DropSourceIndex -1. Once the store has entries again, a selection there shows its own row.
+        For Each f As Object() In {New Object() {"DDflag", True}, New Object() {"DropSource", p}, New Object() {"DropSourceIndex", -1}}
+            GetType(TermDepositKeeper).GetField(CStr(f(0)), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(clsDepositKeeper, f(1))
+        Next
+        Using dlg As New Dialogs()
+            SelectRow(p, 1)
+            SelectRow(p, 0)
+            Assert.Equal("", dlg.All)
+        End Using
+        Assert.Equal(Item(p, 0).Eword, main.T_Eword.Text)
     End Sub
 
     <Fact>
