@@ -379,7 +379,7 @@ Partial Public Class TermDepositKeeper
                                     MsgBoxStyle.YesNo +
                                     MsgBoxStyle.DefaultButton2
         ConfirmTransfer = MsgBox(msg, mstyle, "移送方法の確認") '20160302'
-        If ConfirmTransfer = MsgBoxResult.No Then Exit Sub
+        If ConfirmTransfer = MsgBoxResult.No Then Windows.Forms.Cursor.Current = CursorSave : Exit Sub
 
         If Opt.LabelTransfer = 1 Then
             If LabelContents Then TermDeposit(SecondaryDeposit).Label = TermDeposit(PrimaryDeposit).Label.Clone()
@@ -411,6 +411,7 @@ Partial Public Class TermDepositKeeper
                 uiCommonProgressBar.Visible = False
                 TermDeposit(PrimaryDeposit).DepositDataGrid.DataSource = TermDeposit(PrimaryDeposit).TerminologyItems
                 TermDeposit(SecondaryDeposit).DepositDataGrid.DataSource = TermDeposit(SecondaryDeposit).TerminologyItems
+                Windows.Forms.Cursor.Current = CursorSave
                 Exit Sub
             End If
 

@@ -100,6 +100,7 @@ Public Class TransferTests
         Assert.Contains("ここで処理を打切りますか。", dlg.Seen(1))
         Assert.InRange(Items(S).Count, 100, 2999)
         Assert.Equal("移送開始", main.TransferStart.Text)
+        Assert.Equal(Cursors.Default, Cursor.Current)
         Assert.Same(clsDepositKeeper.Deposit(S).TerminologyItems, clsDepositKeeper.Deposit(S).DepositDataGrid.DataSource)
         Assert.Same(clsDepositKeeper.Deposit(P).TerminologyItems, clsDepositKeeper.Deposit(P).DepositDataGrid.DataSource)
     End Sub
@@ -111,6 +112,7 @@ Public Class TransferTests
         clsTransferOption.LabelTransfer = 1
         clsDepositKeeper.Deposit(P).Label.GlossaryName = "用語集A"
         Assert.Contains("以下の要領で", Transfer(DialogResult.No).All)
+        Assert.Equal(Cursors.Default, Cursor.Current)
         Assert.Empty(Items(S))
         Assert.Equal("", clsDepositKeeper.Deposit(S).Label.GlossaryName)
         Program.CloseStore(S)
