@@ -670,7 +670,8 @@ Partial Public Class TermDepositKeeper
 
         Dim Rownum As Integer
 
-        Rownum = Deposit(depo).DepositDataGrid.CurrentRow().Index
+        ' A grid with no current row (an empty one) gives -1.
+        If Deposit(depo).DepositDataGrid.CurrentRow Is Nothing Then Rownum = -1 Else Rownum = Deposit(depo).DepositDataGrid.CurrentRow().Index
 
         If Rownum <> -1 Then
             ' The grid is unbound so the deletion does not run against a bound grid.
