@@ -359,6 +359,7 @@ Partial Public Class TermDepositKeeper
                             TermDeposit(DropTarget).DepositDataGrid.DataSource = TermDeposit(DropTarget).TerminologyItems
                             TermDeposit(DropTarget).DepositDataGrid(0, ret).Selected = True
                             DropTargetIndex = TermDeposit(DropTarget).DepositDataGrid.CurrentRow().Index
+                            frm.Dispose()
                             Exit Sub
 
                         Case DialogResult.OK                            'Add new
