@@ -52,7 +52,7 @@ Partial Public Class TermDepositKeeper
         gReffByIndex = TermDeposit(depo).TerminologyItems(IDX).clone()
     End Function
     Public Sub gSelectDepositCell(ByVal depo As Integer, ByVal idx As Integer)
-        TermDeposit(DropSource).DepositDataGrid(0, DropSourceIndex).Selected = True
+        TermDeposit(depo).DepositDataGrid(0, idx).Selected = True
     End Sub
     Public Function gConfirm(ByVal deposit() As Integer, ByVal src As xTerminology.Source,
                              ByVal WordList() As xTerminology.xtDefinition.WordTableEntry,
