@@ -504,6 +504,8 @@ Partial Public Class TermDepositKeeper
             If TOBsts = -1 Then
                 Exit Sub
             End If
+            ' From here on the opened file is closed by gClose in Finally, also after an error.
+            OpenFailed = True
             TermDeposit(depo).TobPath = tobfname
             With uiCommonProgressBar
                 .Minimum = 1
@@ -525,8 +527,6 @@ Partial Public Class TermDepositKeeper
                 End If
                 uiCommonProgressBar.Value = i + 1
             Next
-            ' gClose runs in Finally only when this line is reached.
-            OpenFailed = True
 
         Catch
             ' Error 70 is the VB runtime's permission-denied error.
