@@ -254,7 +254,6 @@ Partial Public Class TermDepositKeeper
         ' back into the index, so Name must always match the array position. gRemoveDeposit
         ' renumbers it after compacting.
         TermDeposit(lngNewSize).DepositDataGrid.Name = lngNewSize
-        TermDeposit(lngNewSize).DepositDataGrid.DataSource = TermDeposit(lngNewSize).TerminologyItems
         TermDeposit(lngNewSize).DepositDataGrid.AllowDrop = True
         TermDeposit(lngNewSize).DepositDataGrid.AllowUserToResizeRows = False
         TermDeposit(lngNewSize).DepositDataGrid.MultiSelect() = False
@@ -281,6 +280,7 @@ Partial Public Class TermDepositKeeper
 
         ' The initial capacity is 10000 entries. The list still grows past that if needed.
         TermDeposit(lngNewSize).TerminologyItems = New ArrayList(10000)
+        TermDeposit(lngNewSize).DepositDataGrid.DataSource = TermDeposit(lngNewSize).TerminologyItems
         sGenerateKeyTable(lngNewSize)
 
         TermDeposit(lngNewSize).Label = New xTerminology.DicLabel
