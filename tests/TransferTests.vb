@@ -94,6 +94,7 @@ Public Class TransferTests
                                      End If
                                  End Sub
         clicker.Start()
+        Cursor.Current = Cursors.Default
         Dim dlg As Dialogs = Transfer(DialogResult.Yes, DialogResult.Yes)
         clicker.Dispose()
         Assert.Equal(2, dlg.Seen.Count)
@@ -111,6 +112,7 @@ Public Class TransferTests
         Fill(P, E("apple", "NOUN", "りんご"))
         clsTransferOption.LabelTransfer = 1
         clsDepositKeeper.Deposit(P).Label.GlossaryName = "用語集A"
+        Cursor.Current = Cursors.Default
         Assert.Contains("以下の要領で", Transfer(DialogResult.No).All)
         Assert.Equal(Cursors.Default, Cursor.Current)
         Assert.Empty(Items(S))
