@@ -147,9 +147,10 @@ Public Class ListContents
             If TopOfList = False Then
                 ' cstCompletionAdd is passed ByRef and comes back holding the number of entries
                 ' actually loaded, which is less than 50 near the top. Every held offset has moved
-                ' down by that many entries, so the pointer moves with them.
+                ' down by that many entries, so the pointer moves with them, and stops at the store's
+                ' first entry when fewer were left above than it moved back.
                 sSetText(sEditPage(depo, cstCompletionAdd, -1) & MyPanel.Text)
-                BufferPointer += cstCompletionAdd
+                BufferPointer = Math.Max(BufferPointer + cstCompletionAdd, 0)
             Else
                 BufferPointer = 0
             End If

@@ -400,6 +400,12 @@ Public Class BenchTests
         Assert.Equal("apple　〔名詞〕　りんご", list.Lines(0))
         Program.Invoke(main, "DepositTermListScroll_Scroll", main.DepositTermListScroll, New ScrollEventArgs(ScrollEventType.SmallIncrement, 0, 1))
         Assert.Equal(list.GetFirstCharIndexFromLine(1), list.SelectionStart)
+        main.ListCaption.Text = "ha"                                 ' a page up from the second entry
+        Using dlg As New Dialogs()
+            Program.Invoke(main, "DepositTermListScroll_Scroll", main.DepositTermListScroll, New ScrollEventArgs(ScrollEventType.LargeDecrement, 1, 0))
+            Assert.Equal("", dlg.All)
+        End Using
+        Assert.Equal(0, list.SelectionStart)
     End Sub
 
     ' ---- the rules the jobs rest on ----
