@@ -316,7 +316,9 @@ Partial Public Class TermDepositKeeper
         If SearchStart_A >= 0 Then
             k = SearchStart_A
         ElseIf SearchStart_B >= 0 Then
+            ' Starting at B spends it, so the loop does not jump back to it and save its hits again.
             k = SearchStart_B
+            SearchStart_B = -1
         End If
 
         '合致検査

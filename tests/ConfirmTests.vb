@@ -267,6 +267,23 @@ Public Class ConfirmTests
         End Try
     End Sub
 
+    ''' <summary>A word whose key holds its period ("etc." but no key "etc") is found once.</summary>
+    <Fact>
+    Public Sub KeyWithThePeriod_IsFoundOnce()
+        Dim main As FrmMain = Program.Main()
+        main.MainTab.SelectTab(2)
+        Dim e As Integer = Open(main, "e", "<Term><Eword>each</Eword><Jword>各</Jword></Term><Term><Eword>eat</Eword><Jword>食べる</Jword></Term>" &
+                                           "<Term><Eword>etc.</Eword><Jword>など</Jword></Term><Term><Eword>zoo</Eword><Jword>動物園</Jword></Term>")
+        Try
+            Tick(main, e)
+            Check(main, "Apples etc.")
+            Assert.Equal("etc./など/#" & e + 1 & "：　e", Lines(main))
+            Assert.Equal(1, clsDepositKeeper.Deposit(e).SaveHit.Length)    ' the hits of the last word
+        Finally
+            Close(main, e)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' 優先順位 (▲): the first ticked store marks blue and, with EntrySelect 0, each hit lists the entry of the first
     ''' store holding its longest match; EntrySelect 1 lists every store's entry, numbered; EntryMerge 1 merges them.
