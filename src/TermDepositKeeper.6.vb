@@ -120,8 +120,8 @@ Partial Public Class TermDepositKeeper
             If (cellcursor < DepositList.Length) Then uiDepositList.CurrentCell = uiDepositList.Item(0, cellcursor)
             If (m_CurrentPrimary <> -1) Then uiForm.P_DepositNo.Text = CStr(m_CurrentPrimary + 1)
             If (m_CurrentSecondary <> -1) Then uiForm.S_DepositNo.Text = CStr(m_CurrentSecondary + 1)
-            EventDisabled = False
         End If
+        EventDisabled = False
     End Sub
 
     'リストボックスの表題を表示する

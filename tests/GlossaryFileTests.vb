@@ -111,6 +111,16 @@ Public Class GlossaryFileTests
         End Using
         Assert.Equal(n, clsDepositKeeper.Deposit.Length)
         Assert.Equal(n, main.TermDepositList.Rows.Count)
+        Do While clsDepositKeeper.Deposit IsNot Nothing                 ' every store closed
+            Program.CloseStore(0)
+        Loop
+        Using dlg As New Dialogs()
+            main.P_Capital.Text = "a"                                   ' 先頭文字 with no store drops the letter
+            Assert.Equal("", dlg.All & main.P_Capital.Text)
+        End Using
+        NewStore()                                                      ' one store again, and a fresh start
+        Program.Invoke(main, "sToPrimary", 0)
+        main = Program.Restart()
     End Sub
 
     <Fact>
