@@ -510,7 +510,7 @@ GetOutOfGDI:
                             DupEntry = c1
                             m_DupIndex = JJ
 
-                            Return -1
+                            Return m_DupIndex
                         End If
                     End If
                     If sIsSameEntry(ent, c1, checkitem) = True Then

@@ -425,6 +425,7 @@ Public Class BenchTests
         Assert.Equal(-1, dup(e("apple", "ADJ", "")))                 ' another part
         Assert.Equal(-1, dup(e("Apple", "NOUN", "1")))               ' 大小文字を区別する
         Assert.Equal(-1, dup(e("app", "NOUN", "")))
+        Assert.Equal("apple", Item(p, clsDepositKeeper.gIsDuplicatedEntry(p, 4, e("apple", "ADJ", ""), "")).Eword)   ' with ewd, the 原語 alone
     End Sub
 
     <Fact>
