@@ -495,6 +495,8 @@ Partial Public Class TermDepositKeeper
                 End If
             Next k
         Next i
+        sSortHitEntries(depo)
+        sSeekTransparent = sv_Count
     End Function
 
     Private Function sTrsCompareWords(ByVal s() As WordTableEntry, ByVal tbl() As WordTableEntry, ByVal idx As Integer) As Integer

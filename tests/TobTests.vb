@@ -133,6 +133,14 @@ Public Class TobTests
                 Assert.Equal("", dlg.All)
             End Using
             Assert.Contains("run", main.ConfirmTermList.Text)
+            clsDepositKeeper.gInsert(depo, Entry("saws"), 1, False)                     ' two entries for "saw", listed in order
+            clsDepositKeeper.gInsert(depo, Entry("see", "sees", "saw", "seen", "seeing"), 2, False)
+            main.SourceText.Text = "I saw."
+            Using New Dialogs()
+                Program.Invoke(main, "ConfirmInputButton_KeyDown", main, New KeyEventArgs(Keys.Shift Or Keys.ShiftKey))
+                Program.Invoke(main, "ConfirmInputButton_Click", main, EventArgs.Empty)
+            End Using
+            Assert.StartsWith("saws  verb" & vbLf & "sawsの訳" & vbLf & "#", main.ConfirmTermList.Text)
         Finally
             main.DepositCheckedList.SetItemChecked(row, False)
             clsConfirmOption.SourceFlection = 0
