@@ -300,9 +300,9 @@ Partial Public Class TermDepositKeeper
     ''' </summary>
     Private Sub sSetPosition(ByVal depo As Integer, ByVal flg As Integer, ByVal req As Integer)
 
-        ' This is static, so it is shared by every glossary. req 3 compares with the start stored
-        ' by the most recent req 0 call for any depo.
-        Static firstIndex As Integer
+        ' Holds, for each glossary, the start stored by its latest req 0 call, so req 3 compares
+        ' with that glossary's own start.
+        Static firstIndex As New Dictionary(Of Integer, Integer)
 
         If TermDeposit(depo).SaveHit Is Nothing OrElse TermDeposit(depo).SaveHit.Length = 0 Then
             TermDeposit(depo).CurrentIndex = -1
@@ -336,7 +336,7 @@ Partial Public Class TermDepositKeeper
             Select Case req
                 Case 0
                     TermDeposit(depo).CurrentIndex = sGetFirstPosition(depo)
-                    firstIndex = TermDeposit(depo).CurrentIndex
+                    firstIndex(depo) = TermDeposit(depo).CurrentIndex
                 Case 1
                     TermDeposit(depo).CurrentIndex = sv_Count - 1
                 Case 2
@@ -346,7 +346,7 @@ Partial Public Class TermDepositKeeper
                         TermDeposit(depo).CurrentIndex = TermDeposit(depo).CurrentIndex + 1
                     End If
                 Case 3
-                    If TermDeposit(depo).CurrentIndex = firstIndex Then
+                    If TermDeposit(depo).CurrentIndex = firstIndex(depo) Then
                         TermDeposit(depo).CurrentIndex = -1
                     Else
                         TermDeposit(depo).CurrentIndex = TermDeposit(depo).CurrentIndex - 1
