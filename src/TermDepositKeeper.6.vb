@@ -120,8 +120,8 @@ Partial Public Class TermDepositKeeper
             If (cellcursor < DepositList.Length) Then uiDepositList.CurrentCell = uiDepositList.Item(0, cellcursor)
             If (m_CurrentPrimary <> -1) Then uiForm.P_DepositNo.Text = CStr(m_CurrentPrimary + 1)
             If (m_CurrentSecondary <> -1) Then uiForm.S_DepositNo.Text = CStr(m_CurrentSecondary + 1)
-            EventDisabled = False
         End If
+        EventDisabled = False
     End Sub
 
     'リストボックスの表題を表示する
@@ -316,7 +316,9 @@ Partial Public Class TermDepositKeeper
         If SearchStart_A >= 0 Then
             k = SearchStart_A
         ElseIf SearchStart_B >= 0 Then
+            ' Starting at B spends it, so the loop does not jump back to it and save its hits again.
             k = SearchStart_B
+            SearchStart_B = -1
         End If
 
         '合致検査
@@ -493,6 +495,8 @@ Partial Public Class TermDepositKeeper
                 End If
             Next k
         Next i
+        sSortHitEntries(depo)
+        sSeekTransparent = sv_Count
     End Function
 
     Private Function sTrsCompareWords(ByVal s() As WordTableEntry, ByVal tbl() As WordTableEntry, ByVal idx As Integer) As Integer
