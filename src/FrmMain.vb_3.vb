@@ -28,6 +28,7 @@ Partial Public Class FrmMain
         Dim ttl As String
 
         Dim AcceptInitialRecord As Boolean = True
+        Dim ReplaceStore As Boolean
 
         FileOpen(ifn, path, OpenMode.Input)
         ' An empty file is reported and closed before the store is touched.
@@ -50,7 +51,8 @@ Partial Public Class FrmMain
 
         ' When clsDepositKeeper(depo) is True, the user chooses: Cancel leaves the store alone, No
         ' keeps its entries and passes AcceptInitialRecord False to gImport, and Yes discards
-        ' every entry and marks ChangeStatus "*".
+        ' every entry and marks ChangeStatus "*" once the file's format is settled, just before
+        ' gImport.
         If clsDepositKeeper(depo) = True Then
 
             ans = "この訳語倉庫は他の訳語集で使用中です。すべてを削除して新しい訳語集ファイルの内容に置き換えますか。" & vbCrLf & vbCrLf & "(「いいえ」をクリックすると訳語エントリだけを読み込んで現在の訳語倉庫に追加します。)"
@@ -62,8 +64,7 @@ Partial Public Class FrmMain
                 Case MsgBoxResult.No
                     AcceptInitialRecord = False
                 Case MsgBoxResult.Yes
-                    clsDepositKeeper.gDiscardAllEntries(depo, False)
-                    clsDepositKeeper.Deposit(depo).ChangeStatus = "*"
+                    ReplaceStore = True
                     AcceptInitialRecord = True
             End Select
         End If
@@ -147,6 +148,10 @@ Partial Public Class FrmMain
 
         ' gImport gets the path, not ifn, so the handle is released first.
         FileClose(ifn)
+        If ReplaceStore Then
+            clsDepositKeeper.gDiscardAllEntries(depo, False)
+            clsDepositKeeper.Deposit(depo).ChangeStatus = "*"
+        End If
         rnum = clsDepositKeeper.gImport(depo, path, fType, AcceptInitialRecord)
         ' gImport returns -1 on failure, otherwise the number of entries read.
         If rnum = -1 Then

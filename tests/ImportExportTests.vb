@@ -188,6 +188,9 @@ Public Class ImportExportTests
 
             Assert.EndsWith("ファイルの形式　XYZ はサポートされていません。", Import(Path.Combine(dir, "plain.txt"), DialogResult.No, Format("XYZ"), DialogResult.OK))
             Assert.Equal(4, clsDepositKeeper.Deposit(0).TerminologyItems.Count)
+            ' はい (replace), then the format dialog cancelled: nothing is read, so nothing is discarded.
+            Assert.EndsWith(vbLf & "入力ファイル形式の指定", Import(Path.Combine(dir, "plain.txt"), DialogResult.Yes, DialogResult.Cancel))
+            Assert.Equal(4, clsDepositKeeper.Deposit(0).TerminologyItems.Count)
         Finally
             Clear()
         End Try
