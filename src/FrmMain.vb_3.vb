@@ -74,7 +74,7 @@ Partial Public Class FrmMain
         str = LineInput(ifn) '''Comma is not allowed otherwise ID?
         Dim L() As String = Split(str, "/") '''Though unneccesary if Logovista extension is exclude.
         If L(0) = ";;xTerminology" Then
-            Select Case L(1)
+            Select Case If(L.Length > 1, L(1), "")
                 Case "TWH"
                     fType = 0
                 Case "TAB"
