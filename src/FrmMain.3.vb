@@ -293,8 +293,6 @@ Partial Public Class FrmMain
                 LastSecondary = .LastSecondary
             End If
 
-            LastPrimary = .LastPrimary
-            LastSecondary = .LastSecondary
             LastConfirmTarget = .LastConfirmTarget
 
             clsListOption.FontSize = .optc_FontSize
