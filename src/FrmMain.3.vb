@@ -363,6 +363,9 @@ Partial Public Class FrmMain
             PreString = txt.Substring(0, pos)
             AddString = CStr(data.GetData(DataFormats.Text, True))
             If TailLength > 0 Then TailString = txt.Substring(pos + len, TailLength)
+        Else
+            ' No text to paste: txt and pos stay as they are.
+            Return txt
         End If
 
         pos = PreString.Length + AddString.Length
