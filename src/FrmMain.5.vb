@@ -21,7 +21,7 @@ Partial Public Class FrmMain
         Dim copyM As New ToolStripMenuItem("コピー", img, AddressOf jWordMenuItem_Click)
         Dim pasteM As New ToolStripMenuItem("貼り付け", img, AddressOf jWordMenuItem_Click)
         Dim deleteM As New ToolStripMenuItem("削除", img, AddressOf jWordMenuItem_Click)
-        Dim cutline As New ToolStripMenuItem("-")
+        Dim cutline As New ToolStripSeparator
         Dim shapeM As New ToolStripMenuItem("整形", img, AddressOf jWordMenuItem_Click)
         Dim selectM As New ToolStripMenuItem("選択", img, AddressOf jWordMenuItem_Click)
         Dim strincM As New ToolStripMenuItem("絞る", img, AddressOf jWordMenuItem_Click)
