@@ -140,6 +140,7 @@ Partial Public Class FrmMain
             Select Case DoubleItemCheck.ShowDialog()
                 Case Windows.Forms.DialogResult.Cancel
                     clsDepositKeeper.Deposit(depoto).DepositDataGrid.DataSource = clsDepositKeeper.Deposit(depoto).TerminologyItems
+                    DoubleItemCheck.Dispose()
                     Exit Sub
                 Case Windows.Forms.DialogResult.OK
                     clsDepositKeeper.gDeleteTerm(depoto, lIndex, False)
