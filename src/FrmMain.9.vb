@@ -89,6 +89,7 @@ Partial Public Class FrmMain
             Exit Sub
         End If
         clsDepositKeeper.gDiscardAllEntries(depo, frmDiscard.ClearProperty.checked)
+        frmDiscard.dispose()
         ' "*" marks the store as changed.
         clsDepositKeeper.Deposit(depo).ChangeStatus = "*"
         If MainTab.SelectedTab.Text <> "編集" Then MainTab.SelectTab(0)
