@@ -216,6 +216,7 @@ Partial Public Class FrmMain
         Dim MainAbout As New frmAboutMe
         CommonMessage.Text = ""
         MainAbout.ShowDialog()
+        MainAbout.Dispose()
     End Sub
 
     Private Sub mnu_User_Click(sender As Object, e As EventArgs) Handles mnu_User.Click
