@@ -339,7 +339,7 @@ Partial Public Class FrmMain
             If myChecked.Length Then
                 clsConfirm.gPerformConfirmation(myChecked, True)
             End If
-            clsRetrieve.gList(TermDepositList.CurrentRow.Index, RetrieveCaption.Text)
+            If TermDepositList.CurrentRow IsNot Nothing Then clsRetrieve.gList(TermDepositList.CurrentRow.Index, RetrieveCaption.Text)
             ShiftKeyPressed = False
         End If
         ' This is the same label text as set on entering tab 2; keep both in step.
