@@ -719,6 +719,8 @@ Partial Public Class FrmMain
 
                 clsDepositKeeper.gRefreshTermList(-1)
 
+                ' 使用後ウィンドウを消去
+                .dispose()
             End With
 
 
