@@ -293,8 +293,6 @@ Partial Public Class FrmMain
                 LastSecondary = .LastSecondary
             End If
 
-            LastPrimary = .LastPrimary
-            LastSecondary = .LastSecondary
             LastConfirmTarget = .LastConfirmTarget
 
             clsListOption.FontSize = .optc_FontSize
@@ -365,6 +363,9 @@ Partial Public Class FrmMain
             PreString = txt.Substring(0, pos)
             AddString = CStr(data.GetData(DataFormats.Text, True))
             If TailLength > 0 Then TailString = txt.Substring(pos + len, TailLength)
+        Else
+            ' No text to paste: txt and pos stay as they are.
+            Return txt
         End If
 
         pos = PreString.Length + AddString.Length

@@ -89,6 +89,7 @@ Partial Public Class FrmMain
             Exit Sub
         End If
         clsDepositKeeper.gDiscardAllEntries(depo, frmDiscard.ClearProperty.checked)
+        frmDiscard.dispose()
         ' "*" marks the store as changed.
         clsDepositKeeper.Deposit(depo).ChangeStatus = "*"
         If MainTab.SelectedTab.Text <> "編集" Then MainTab.SelectTab(0)
@@ -140,6 +141,7 @@ Partial Public Class FrmMain
             Select Case DoubleItemCheck.ShowDialog()
                 Case Windows.Forms.DialogResult.Cancel
                     clsDepositKeeper.Deposit(depoto).DepositDataGrid.DataSource = clsDepositKeeper.Deposit(depoto).TerminologyItems
+                    DoubleItemCheck.Dispose()
                     Exit Sub
                 Case Windows.Forms.DialogResult.OK
                     clsDepositKeeper.gDeleteTerm(depoto, lIndex, False)
@@ -214,6 +216,7 @@ Partial Public Class FrmMain
         Dim MainAbout As New frmAboutMe
         CommonMessage.Text = ""
         MainAbout.ShowDialog()
+        MainAbout.Dispose()
     End Sub
 
     Private Sub mnu_User_Click(sender As Object, e As EventArgs) Handles mnu_User.Click
