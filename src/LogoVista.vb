@@ -563,12 +563,6 @@ Public Class Logovista
         End If
         wokstr(20) = syub
 
-        wokstr(21) = ""               ' AnotherForm
-        wokstr(22) = ""
-        wokstr(23) = ""
-        wokstr(24) = ""
-        wokstr(25) = ""
-
         ' Fields not set above, such as 13 for nouns, are Nothing and become "".
         For ix = 0 To wokstr.Length - 1             ' おまじない
             If wokstr(ix) Is Nothing Then

@@ -116,14 +116,14 @@ Public Class ImportExportTests
     End Sub
 
     ''' <summary>LogoVista: one line per translation, so each piece comes back as an entry of its own; a verb with no
-    ''' pattern (written as VERB) comes back a verb.</summary>
+    ''' pattern (written as VERB) comes back a verb; the Stat columns come back.</summary>
     <Fact>
     Public Sub LogoVista_ImportsBackOneEntryPerTranslation()
         Dim main As FrmMain = Program.Main()
         Dim file As String = Path.Combine(Program.Scratch(), "lv.txt")
         Try
             Fill()
-            clsDepositKeeper.gAdd(0, New TerminologyItem_A(0, {"run", "VERB", "走る"}))
+            clsDepositKeeper.gAdd(0, New TerminologyItem_A(0, {"run", "VERB", "走る"}) With {.Stat2 = "1", .Stat5 = "2"})
             Assert.Equal(4, clsDepositKeeper.gExport(0, file, 7, clsRegistry.XTSM))
             Assert.Equal(";;LVEJ User Dictionary Text File Format version A.1", IO.File.ReadAllLines(file)(0))
 
@@ -138,6 +138,8 @@ Public Class ImportExportTests
                 "box, large¦NOUN¦大箱¦¦¦¦boxes, large¦¦¦¦¦¦¦¦¦¦¦¦" & x & "¦" & x & "¦" & x,
                 "give¦VERB¦与える¦¦¦¦gives¦gave¦given¦giving¦¦¦¦VT_prep¦A¦¦に¦を¦" & x & "¦" & mask & "¦" & x,
                 "run¦VERB¦走る¦¦¦¦¦¦¦¦¦¦¦¦¦¦¦¦" & x & "¦" & x & "¦" & x}, Entries())
+            Dim r As TerminologyItem_A = CType(clsDepositKeeper.Deposit(0).TerminologyItems(4), TerminologyItem_A)
+            Assert.Equal("0,1,0,0,2", String.Join(",", r.Stat1, r.Stat2, r.Stat3, r.Stat4, r.Stat5))
         Finally
             Clear()
         End Try
