@@ -236,7 +236,7 @@ Public Class Retrieve
         If svDepo <> -1 Then
             If depo = svDepo Then
                 svDepo = -1
-            ElseIf depo > svDepo Then
+            ElseIf depo < svDepo Then
                 svDepo -= 1
             End If
         End If

@@ -45,6 +45,7 @@ Public Class RetrieveTests
     <Fact>
     Public Sub SaveHits_ReplacesTheChosenStoresEntries_AndLeavesOutTheSearchedStore()
         Dim s As Integer = NewStore(Sample)
+        Dim a As Integer = NewStore({"<Eword>ant</Eword>"})
         Dim t As Integer = NewStore({"<Eword>zebra</Eword><Jword>シマウマ</Jword>"})
         main.TermDepositList.CurrentCell = main.TermDepositList(0, s)
         Search("原語", "後方一致", "disk")
@@ -70,6 +71,20 @@ Public Class RetrieveTests
         Assert.True(replaceFirst)
         Assert.Equal("disk,hard disk", Ewords(t))
         Assert.Equal("*", clsDepositKeeper.Deposit(t).ChangeStatus)
+
+        ' A store before the target is closed: the next 保存 still offers the target first.
+        opened.Remove(t)
+        Program.CloseStore(a)
+        main.TermDepositList.CurrentCell = main.TermDepositList(0, s)
+        Dim chosen As String = ""
+        Using dlg As New Dialogs(New Func(Of Form, DialogResult)(
+            Function(f)
+                chosen = CStr(CType(f, frmSave).SaveDeposit.SelectedItem)
+                Return DialogResult.Cancel
+            End Function))
+            Invoke(main, "SaveRetrieval_Click", main, EventArgs.Empty)
+        End Using
+        Assert.StartsWith("#" & t & " ", chosen)
     End Sub
 
     ''' <summary>Keys typed in upper case; 後方一致 failed with them before (program.md slip 11).</summary>
