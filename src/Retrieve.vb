@@ -148,6 +148,10 @@ Public Class Retrieve
             MsgBox("保存するデータがありません。")
             Exit Sub
         End If
+        If clsDepositKeeper.Deposit.Length < 2 Then
+            MsgBox("保存するには検索した訳語倉庫のほかに訳語倉庫が必要です。")
+            Exit Sub
+        End If
 
         Dim saveform As New frmSave
 

@@ -141,7 +141,7 @@ Public Class RetrieveTests
 
     ''' <summary>
     ''' With no other store left, an earlier save's target list (made when there were more stores)
-    ''' must not send the hits into their own store (it emptied the store).
+    ''' must not send the hits into their own store (it emptied the store); 保存 says another store is needed.
     ''' </summary>
     <Fact>
     Public Sub SaveWithNoOtherStoreLeft_LeavesTheSearchedStoreAsItIs()
@@ -161,6 +161,7 @@ Public Class RetrieveTests
         Using dlg As New Dialogs(DialogResult.Yes, DialogResult.OK)
             Invoke(main, "SaveRetrieval_Click", main, EventArgs.Empty)
             Assert.DoesNotContain("保存方法", dlg.Seen)
+            Assert.Equal({"保存するには検索した訳語倉庫のほかに訳語倉庫が必要です。"}, dlg.Seen)
         End Using
         Assert.Equal("apple,disk,hard disk,run", Ewords(0))
         Program.CloseStore(0)
