@@ -231,6 +231,8 @@ Public Class Retrieve
             saveform.Dispose()
             clsDepositKeeper.gSaveRetrieval(depo, svDepo, clsDepositKeeper.Deposit(depo).RetrievedEntryIndex, _
                                       svReplace, svDuplicate)
+        Else
+            saveform.Dispose()
         End If
     End Sub
 
