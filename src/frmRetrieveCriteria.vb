@@ -64,6 +64,8 @@ Public Class frmRetrieveCriteria
 	
 	Public Sub New()
 		MyBase.New()
+		InitializeComponent()
+		InitPanel()
 	End Sub
 	
 	Public WriteOnly Property FormParent() As Form
@@ -152,12 +154,12 @@ Public Class frmRetrieveCriteria
             End If
             CriteriaList(3) = TargetAbbr.Text   ' 略語
 
-            ' "すべて" sends an empty level. Any other text, typed or picked, is passed on as is, so
-            ' "12" stays "12".
+            ' "すべて" sends an empty level and "(指定なし)" the no-level code "\". Any other text,
+            ' typed or picked, is passed on as is, so "12" stays "12".
             Select Case TargetLevel.Text    ' レベル選択
                 Case "すべて"
                     CriteriaList(4) = ""
-                Case "(なし)"
+                Case "(指定なし)"
                     CriteriaList(4) = "\"
                 Case Else
                     CriteriaList(4) = TargetLevel.Text
