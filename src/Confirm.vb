@@ -205,7 +205,6 @@ Public Class Confirm
             If Not shift Then
                 dt = Clipboard.GetDataObject()
                 If dt IsNot Nothing AndAlso dt.GetDataPresent(DataFormats.UnicodeText, True) Then
-                    cs = Cursor.Current
                     Cursor.Current = Cursors.WaitCursor
 
                     Call sPutMessage("クリップボード読込み中")
@@ -400,6 +399,8 @@ Public Class Confirm
 
             ' svDepo is a list position, so it is mapped through svDepoList to the deposit number.
             Call clsDepositKeeper.gSaveConfirm(svDepoList(svDepo), ListTable, svReplace, svDuplicate)
+        Else
+            frm.Dispose()
         End If
     End Sub
     '*** End of gSaveResult ********************************************
@@ -1307,17 +1308,17 @@ Public Class Confirm
     Private Sub sSetIndent(ByRef ct As RichTextBox, ByVal indent As Integer, ByVal hang As Integer)
 
         Dim ht As Integer = hang                           ' Hanging Indent (Initial Value)
-        ' A negative hang is clamped to 0. Otherwise FontSize values 9, 12 and 16 add 4, 8 and 18,
-        ' and any other value uses hang unchanged.
+        ' A negative hang is clamped to 0. Otherwise the list's font sizes 10, 12 and 14 add 4, 8
+        ' and 18.
         If ht < 0 Then                                     ' Indent Depth MUST be Over Zero
             ht = 0
         Else
-            Select Case clsListOption.FontSize
-                Case 9
+            Select Case sGetFontSize(clsListOption.FontSize)
+                Case 10
                     ht = hang + 4
                 Case 12
                     ht = hang + 8
-                Case 16
+                Case 14
                     ht = hang + 18
             End Select
         End If
