@@ -309,7 +309,7 @@ Partial Class frmMainOption
         Me.OptEditJword.Size = New System.Drawing.Size(226, 36)
         Me.OptEditJword.TabIndex = 1
         Me.OptEditJword.TabStop = True
-        Me.OptEditJword.Text = "編集する（パイプー>コンマ変換と\n編集）"
+        Me.OptEditJword.Text = "編集する（パイプー>コンマ変換と" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "編集）"
         Me.OptEditJword.UseVisualStyleBackColor = True
         '
         'OptNoEditJword
