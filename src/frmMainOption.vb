@@ -371,7 +371,7 @@ Public Class frmMainOption
 
         ofdFlection.Title = "活用語尾取得用辞書"
         ofdFlection.Filter = "訳語集TOBファイル(*.tob)|*.tob|すべてのファイル(*.*)|*.*"
-        ofdFlection.DefaultExt = "tsc"
+        ofdFlection.DefaultExt = "tob"
         ' FilterIndex is 1-based, so this selects the *.tob filter.
         ofdFlection.FilterIndex = 1
 
@@ -401,5 +401,6 @@ Public Class frmMainOption
             ' returns.
             FlictionDicError.Text = xTerminology.xtCommonSubroutine.cTobErrorMessage(clsConfirm.Status)
         End If
+        ofdFlection.Dispose()
     End Sub
 End Class
