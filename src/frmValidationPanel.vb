@@ -131,6 +131,7 @@ Public Class frmValidationPanel
             Dim newFile As StreamReader = _
                             New StreamReader(schema)
             SchemaBox.Text = newFile.ReadToEnd()
+            newFile.Close()
         Catch
             MsgBox("検証のFileList_SelectedIndexChangedで予期しないエラーが発生しました。" & Chr(13) & _
                    "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
