@@ -148,6 +148,10 @@ Public Class Retrieve
             MsgBox("保存するデータがありません。")
             Exit Sub
         End If
+        If clsDepositKeeper.Deposit.Length < 2 Then
+            MsgBox("保存するには検索した訳語倉庫のほかに訳語倉庫が必要です。")
+            Exit Sub
+        End If
 
         Dim saveform As New frmSave
 
@@ -227,6 +231,8 @@ Public Class Retrieve
             saveform.Dispose()
             clsDepositKeeper.gSaveRetrieval(depo, svDepo, clsDepositKeeper.Deposit(depo).RetrievedEntryIndex, _
                                       svReplace, svDuplicate)
+        Else
+            saveform.Dispose()
         End If
     End Sub
 
@@ -236,7 +242,7 @@ Public Class Retrieve
         If svDepo <> -1 Then
             If depo = svDepo Then
                 svDepo = -1
-            ElseIf depo > svDepo Then
+            ElseIf depo < svDepo Then
                 svDepo -= 1
             End If
         End If

@@ -45,6 +45,7 @@ Public Class RetrieveTests
     <Fact>
     Public Sub SaveHits_ReplacesTheChosenStoresEntries_AndLeavesOutTheSearchedStore()
         Dim s As Integer = NewStore(Sample)
+        Dim a As Integer = NewStore({"<Eword>ant</Eword>"})
         Dim t As Integer = NewStore({"<Eword>zebra</Eword><Jword>シマウマ</Jword>"})
         main.TermDepositList.CurrentCell = main.TermDepositList(0, s)
         Search("原語", "後方一致", "disk")
@@ -71,6 +72,20 @@ Public Class RetrieveTests
         Assert.Equal("disk,hard disk", Ewords(t))
         Assert.False(clsDepositKeeper.Deposit(s).TerminologyItems.Contains(clsDepositKeeper.Deposit(t).TerminologyItems(0)))   ' a copy
         Assert.Equal("*", clsDepositKeeper.Deposit(t).ChangeStatus)
+
+        ' A store before the target is closed: the next 保存 still offers the target first.
+        opened.Remove(t)
+        Program.CloseStore(a)
+        main.TermDepositList.CurrentCell = main.TermDepositList(0, s)
+        Dim chosen As String = ""
+        Using dlg As New Dialogs(New Func(Of Form, DialogResult)(
+            Function(f)
+                chosen = CStr(CType(f, frmSave).SaveDeposit.SelectedItem)
+                Return DialogResult.Cancel
+            End Function))
+            Invoke(main, "SaveRetrieval_Click", main, EventArgs.Empty)
+        End Using
+        Assert.StartsWith("#" & t & " ", chosen)
     End Sub
 
     ''' <summary>Keys typed in upper case; 後方一致 failed with them before (program.md slip 11).</summary>
@@ -127,7 +142,7 @@ Public Class RetrieveTests
 
     ''' <summary>
     ''' With no other store left, an earlier save's target list (made when there were more stores)
-    ''' must not send the hits into their own store (it emptied the store).
+    ''' must not send the hits into their own store (it emptied the store); 保存 says another store is needed.
     ''' </summary>
     <Fact>
     Public Sub SaveWithNoOtherStoreLeft_LeavesTheSearchedStoreAsItIs()
@@ -147,6 +162,7 @@ Public Class RetrieveTests
         Using dlg As New Dialogs(DialogResult.Yes, DialogResult.OK)
             Invoke(main, "SaveRetrieval_Click", main, EventArgs.Empty)
             Assert.DoesNotContain("保存方法", dlg.Seen)
+            Assert.Equal({"保存するには検索した訳語倉庫のほかに訳語倉庫が必要です。"}, dlg.Seen)
         End Using
         Assert.Equal("apple,disk,hard disk,run", Ewords(0))
         Program.CloseStore(0)
