@@ -630,6 +630,7 @@ Partial Public Class FrmMain
     Private Sub sOpenDeposit()
 
         Dim dNumber As Integer
+        Dim openDepositForm As Object = Nothing
         Try
 
             clsDepositKeeper.EventDisabled = True
@@ -651,7 +652,7 @@ Partial Public Class FrmMain
             ' The dialog is held As Object, so OpenDepoMessage, preread, primarypanel and
             ' secondarypanel are bound by name at run time. A misspelled member still compiles and
             ' fails only when reached, landing in the Catch below.
-            Dim openDepositForm As Object = New frmOpenDeposit
+            openDepositForm = New frmOpenDeposit
             With openDepositForm
                 .OpenDepoMessage.text = _
                 "新しく訳語倉庫＃" & CStr(dNumber + 1) & _
@@ -719,8 +720,6 @@ Partial Public Class FrmMain
 
                 clsDepositKeeper.gRefreshTermList(-1)
 
-                ' 使用後ウィンドウを消去
-                .dispose()
             End With
 
 
@@ -733,6 +732,8 @@ Partial Public Class FrmMain
             ' EventDisabled is reset here as well, so it cannot stay set if something throws
             ' between setting and clearing it above.
             clsDepositKeeper.EventDisabled = False
+            ' 使用後ウィンドウを消去 (after OK, or after an error once the dialog was shown)
+            If openDepositForm IsNot Nothing Then openDepositForm.Dispose()
         End Try
 
     End Sub
