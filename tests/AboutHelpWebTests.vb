@@ -1,6 +1,6 @@
 ''' <summary>
-''' J04-J06, J38, J39: the about box, help, user page and the web example search. The help viewer,
-''' the browser engine and the external browser are not here (D8), so the jobs are followed up to
+''' The about box, help, user page and the web example search. The help viewer,
+''' the browser engine and the external browser are not here, so the jobs are followed up to
 ''' the call that hands over the path or URL.
 ''' </summary>
 Public Class AboutHelpWebTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J11, J20-J29, J31, J32: the bench (作業台) and the entries of the panels' stores, driven through the
+''' The bench (作業台) and the entries of the panels' stores, driven through the
 ''' main window's own controls and handlers; then the rules they rest on.
 ''' Each test starts from an emptied primary store and leaves one store behind, with the bench unchanged.
 ''' </summary>
@@ -99,7 +99,7 @@ Public Class BenchTests
     ' ---- the jobs ----
 
     <Fact>
-    Public Sub J20_AddOnTheBench_KeepsEveryFieldInSortOrder_AndRefusesAnEmptyEword()
+    Public Sub AddOnTheBench_KeepsEveryFieldInSortOrder_AndRefusesAnEmptyEword()
         Using dlg As New Dialogs()
             main.P_Add.PerformClick()
             Assert.Equal("作業台：新規訳語エントリ入力　訳語倉庫＃" & (p + 1), main.CommonMessage.Text)
@@ -127,12 +127,12 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J21_EditAnEntry_ReplacesIt_AndAChanged原語AsksOverwriteAddOrCancel()
+    Public Sub EditAnEntry_ReplacesIt_AndAChanged原語AsksOverwriteAddOrCancel()
         Add("apple", "りんご")
         Add("disk", "ディスク")
         Add("zoo", "動物園")
         SelectRow(p, 0)
-        main.EnterButton.PerformClick()                      ' unchanged: no second copy (slip 10)
+        main.EnterButton.PerformClick()                      ' unchanged: no second copy
         Assert.Equal("apple,disk,zoo", Ewords(p))
         main.T_Jword.Text = "林檎"
         main.EnterButton.PerformClick()
@@ -150,7 +150,7 @@ Public Class BenchTests
         Assert.Equal("apple,disc,zoo,zoos", Ewords(p))
         SelectRow(p, 0)
         main.T_Eword.Text = "apples"
-        Using dlg As New Dialogs(DialogResult.Cancel)       ' closed by its title bar: no answer (slip 8)
+        Using dlg As New Dialogs(DialogResult.Cancel)       ' closed by its title bar: no answer
             main.EnterButton.PerformClick()
             Assert.Equal("変更の確認", dlg.All)
         End Using
@@ -158,7 +158,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J22_Undo_PutsTheSavedEntryBackOnTheBench_AndUnlocksTheMenus()
+    Public Sub Undo_PutsTheSavedEntryBackOnTheBench_AndUnlocksTheMenus()
         Add("apple", "りんご", "名詞")
         SelectRow(p, 0)
         main.T_Jword.Text = "x"
@@ -173,7 +173,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J23_Delete_AsksForTheEntryOnTheBench_AndRemovesEvenTheLastRow()
+    Public Sub Delete_AsksForTheEntryOnTheBench_AndRemovesEvenTheLastRow()
         Using dlg As New Dialogs()
             main.P_Delete.PerformClick()
             Assert.Equal("#" & (p + 1) & "訳語倉庫には訳語エントリが登録されていません。", dlg.All)
@@ -195,7 +195,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J24_DiscardAll_EmptiesTheStore_ClearsThePropertiesOnlyWhenAsked_AndTheKeyTableFollows()
+    Public Sub DiscardAll_EmptiesTheStore_ClearsThePropertiesOnlyWhenAsked_AndTheKeyTableFollows()
         clsDepositKeeper.Deposit(p).Label.GlossaryName = "用語集"
         Add("apple", "りんご")
         Add("disk", "ディスク")
@@ -228,7 +228,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J25_GenerateInflections_ForNounsAndVerbsOnly()
+    Public Sub GenerateInflections_ForNounsAndVerbsOnly()
         main.P_Add.PerformClick()
         Dim forms As Func(Of String, String, String) =
             Function(part, word)
@@ -246,7 +246,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J26_TranslationTools_SelectNarrowSwapAndTidyTheAlternatives()
+    Public Sub TranslationTools_SelectNarrowSwapAndTidyTheAlternatives()
         main.P_Add.PerformClick()
         Dim j As RichTextBox = main.T_Jword
         j.Text = "走る | 実行する | 運営する"
@@ -269,7 +269,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J26_J28_TheTranslationMenuOpensWithAnEmptyClipboard_AndPastes()
+    Public Sub TheTranslationMenuOpensWithAnEmptyClipboard_AndPastes()
         main.P_Add.PerformClick()
         Clipboard.Clear()
         Dim open As Action = Sub() Program.Invoke(main, "JwordContextMenuStrip_Opening", main.JwordContextMenuStrip, New ComponentModel.CancelEventArgs())
@@ -288,7 +288,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J28_ThePropertyDialogsMenusOpenWithAnEmptyClipboard()
+    Public Sub ThePropertyDialogsMenusOpenWithAnEmptyClipboard()
         Clipboard.Clear()
         Dim pasteEnabled As Object = Nothing
         Using dlg As New Dialogs(Function(f)
@@ -306,7 +306,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J27_CapitalButton_TogglesTheFirstLetterOfEachPlainWord()
+    Public Sub CapitalButton_TogglesTheFirstLetterOfEachPlainWord()
         main.P_Add.PerformClick()
         main.T_Eword.Text = "hello World McDonald"
         main.Capital.PerformClick()
@@ -314,7 +314,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J11_FirstLetters_JumpToTheEntry_SelectItsRow_AndSetTheSearchKey()
+    Public Sub FirstLetters_JumpToTheEntry_SelectItsRow_AndSetTheSearchKey()
         Using dlg As New Dialogs()
             main.P_Capital.Text = "a"                        ' empty store: the letters are erased
             Assert.Equal("", main.P_Capital.Text)
@@ -334,7 +334,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J29_CopyToTheOtherPanel_WithTheDuplicateDialog()
+    Public Sub CopyToTheOtherPanel_WithTheDuplicateDialog()
         Dim s As Integer = OpenSecondary()
         Add("apple", "林檎", "名詞", secondary:=True)
         Add("apple", "りんご", "名詞")
@@ -378,7 +378,7 @@ Public Class BenchTests
     End Sub
 
     <Fact>
-    Public Sub J31_TextDraggedFrom登録確認_BecomesAnEntry_EvenAfterAClickOnThatGrid()
+    Public Sub TextDraggedFrom登録確認_BecomesAnEntry_EvenAfterAClickOnThatGrid()
         Add("apple", "りんご")
         Dim g As DataGridView = clsDepositKeeper.Deposit(p).DepositDataGrid
         Program.Invoke(clsDepositKeeper, "sHandleMouseDown", g, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
@@ -389,12 +389,12 @@ Public Class BenchTests
         Dim blank As New TerminologyItem_A
         blank.Eword = xtCommonSubroutine.cFormat("  ", "N").Trim                           ' a selection of blanks
         Drop(p, blank)
-        clsDepositKeeper.gCheckKeyTable()                                                   ' slip 23: the key table builds
+        clsDepositKeeper.gCheckKeyTable()                                                   ' the key table builds
         Assert.Equal(3, clsDepositKeeper.Deposit(p).TerminologyItems.Count)
     End Sub
 
     <Fact>
-    Public Sub J32_ListTab_OneLinePerEntry_JumpsByFirstLetters_AndScrolls()
+    Public Sub ListTab_OneLinePerEntry_JumpsByFirstLetters_AndScrolls()
         Add("apple", "りんご", "名詞")
         Add("hard disk", "ハードディスク")
         Add("zoo", "動物園")

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J35 登録確認 (check English source text against the ticked stores) and J36 保存 (save the results into an
+''' 登録確認 (check English source text against the ticked stores) and 保存 (save the results into an
 ''' unticked store), driven through FrmMain's own handlers as the buttons call them.
 ''' </summary>
 Public Class ConfirmTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 3, glossary files: J02, J03, J07-J10, J12-J14, J18, J19 through the main window's own handlers,
+''' Glossary files, through the main window's own handlers,
 ''' as the menus, toolbar and store list call them. Each test works on stores it opens itself and closes
 ''' them again, so the running program is left with its first store in the primary panel.
 ''' </summary>
@@ -9,7 +9,7 @@ Public Class GlossaryFileTests
     Private main As FrmMain = Program.Main()
     Private ReadOnly dir As String = Program.Scratch()
 
-    ''' <summary>A glossary file of three entries (s.tsc of jobs.md §5, with one property).</summary>
+    ''' <summary>A glossary file of three entries (with one property).</summary>
     Private Function Sample(ByVal name As String, Optional ByVal eword As String = "apple") As String
         Return Program.WriteGlossary(Path.Combine(dir, name), "テスト用語集",
             "<Term><Eword>" & eword & "</Eword><Jword>りんご</Jword><Part>NOUN</Part><Flection1>apples</Flection1></Term>" &
@@ -26,7 +26,7 @@ Public Class GlossaryFileTests
         main.TermDepositList.CurrentCell = main.TermDepositList(0, n)
     End Sub
 
-    ''' <summary>J07 from the menu: a new store in the list only, with the file read at once when one is given.</summary>
+    ''' <summary>訳語倉庫を開く from the menu: a new store in the list only, with the file read at once when one is given.</summary>
     Private Function NewStore(Optional ByVal file As String = Nothing) As Integer
         Dim replies As New List(Of Object)
         replies.Add(New Func(Of Form, DialogResult)(Function(f As Form)
@@ -76,7 +76,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J07_NewStoreReadsAFileAtOnceAndGoesToThePrimaryPanel()
+    Public Sub NewStoreReadsAFileAtOnceAndGoesToThePrimaryPanel()
         Dim file As String = Sample("s.tsc")
         Dim fill As Func(Of Form, DialogResult) = Function(f As Form)
                                                       Dim o As Object = f
@@ -96,7 +96,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J08_CloseWarnsTwiceForAChangedStore_AndRemovesIt()
+    Public Sub CloseWarnsTwiceForAChangedStore_AndRemovesIt()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         clsDepositKeeper.Deposit(n).ChangeStatus = "*"
         SelectRow(n)
@@ -124,7 +124,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J09_MenuToolbarAndNumberBoxPlaceAStoreInAPanel()
+    Public Sub MenuToolbarAndNumberBoxPlaceAStoreInAPanel()
         Dim n As Integer = NewStore()
         SelectRow(n)
         Using dlg As New Dialogs(DialogResult.Yes)
@@ -148,7 +148,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J09_DroppingAStoreRowOnAnEmptyPanelPlacesIt()
+    Public Sub DroppingAStoreRowOnAnEmptyPanelPlacesIt()
         Dim n As Integer = NewStore()
         Assert.Equal(-1, clsDepositKeeper.CurrentSecondary)
         Dim drop As New DragEventArgs(New DataObject("TermDepositList", n), 0, 0, 0, DragDropEffects.Move, DragDropEffects.None)
@@ -159,7 +159,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J10_SelectingAStoreRowMakesItCurrent()
+    Public Sub SelectingAStoreRowMakesItCurrent()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         SelectRow(0)
         SelectRow(n)
@@ -171,7 +171,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J12_ReadFromTheMenu_GivesEntriesPropertiesAndFileName()
+    Public Sub ReadFromTheMenu_GivesEntriesPropertiesAndFileName()
         Dim n As Integer = NewStore()
         Dim file As String = Sample("s.tsc")
         SelectRow(n)
@@ -189,7 +189,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J12_ReadIntoAnOccupiedStore_CancelKeeps_NoAppends_YesReplaces()
+    Public Sub ReadIntoAnOccupiedStore_CancelKeeps_NoAppends_YesReplaces()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim other As String = Sample("t.tsc", "zebra")
         SelectRow(n)
@@ -226,7 +226,7 @@ Public Class GlossaryFileTests
 
     ''' <summary>Read over an occupied store with はい (replace): the store is emptied, and the store list still selects.</summary>
     <Fact>
-    Public Sub J12_AFileThatIsNoGlossary_IsNotRead()
+    Public Sub AFileThatIsNoGlossary_IsNotRead()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim file As String = Path.Combine(dir, "memo.txt")
         System.IO.File.WriteAllText(file, "apple" & vbTab & "りんご")
@@ -242,7 +242,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J13_OverwriteWritesTheChangedStoreToItsFile_WhateverItsExtension()
+    Public Sub OverwriteWritesTheChangedStoreToItsFile_WhateverItsExtension()
         For Each name As String In {"s.tsc", "s.txt"}
             Dim n As Integer = NewStore(Sample(name))
             SelectRow(n)
@@ -268,7 +268,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J14_SaveAsThenCloseAndReadAgain_GivesTheSameEntriesAndProperties()
+    Public Sub SaveAsThenCloseAndReadAgain_GivesTheSameEntriesAndProperties()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim a As String = Path.Combine(dir, "a.tsc")
         Dim label() As String = {"名", "文書|2", "分類", "内容" & vbCrLf & "2行目", "編集", "発行", "履歴", "メモ"}
@@ -311,7 +311,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J14_SavedAsTwh_ReadsBackWithTheSameEntriesAndProperties_AndAnOverwriteKeepsTheEdit()
+    Public Sub SavedAsTwh_ReadsBackWithTheSameEntriesAndProperties_AndAnOverwriteKeepsTheEdit()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim x As String = Path.Combine(dir, "x.twh")
         Store(n).Label.History = "履歴"
@@ -339,7 +339,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J19_PropertiesShowTheStore_AndOKKeepsTheEdits()
+    Public Sub PropertiesShowTheStore_AndOKKeepsTheEdits()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Dim shown As String = ""
         SelectRow(n)
@@ -370,7 +370,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J18_ValidateListsNoErrorForAGoodFile_AndTheErrorsOfABrokenOne()
+    Public Sub ValidateListsNoErrorForAGoodFile_AndTheErrorsOfABrokenOne()
         Dim good As String = Sample("s.tsc")
         Dim bad1 As String = Path.Combine(dir, "bad1.tsc")
         Dim bad2 As String = Path.Combine(dir, "bad2.tsc")
@@ -393,7 +393,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J02_FilesOnTheCommandLineOpenInStoresOfTheirOwn()
+    Public Sub FilesOnTheCommandLineOpenInStoresOfTheirOwn()
         Dim file As String = Sample("s.tsc")
         Dim missing As String = Path.Combine(dir, "none.tsc")
         Using dlg As New Dialogs()
@@ -420,7 +420,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J03_QuitWithAChangedStore_NoKeepsTheProgramOpen()
+    Public Sub QuitWithAChangedStore_NoKeepsTheProgramOpen()
         Dim n As Integer = NewStore()
         clsDepositKeeper.Deposit(n).ChangeStatus = "*"
         Using dlg As New Dialogs(DialogResult.No)
@@ -437,7 +437,7 @@ Public Class GlossaryFileTests
     End Sub
 
     <Fact>
-    Public Sub J03_TheNextStartReopensTheStoresInTheirPanels()
+    Public Sub TheNextStartReopensTheStoresInTheirPanels()
         Dim n As Integer = NewStore(Sample("s.tsc"))
         Program.Invoke(main, "sToSecondary", n)
         Using dlg As New Dialogs()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J15 インポート and J16 エキスポート: what gExport writes (as sExport calls it after the save dialog),
+''' インポート and エキスポート: what gExport writes (as sExport calls it after the save dialog),
 ''' sReadTextFile (as sImport calls it after the open dialog) reads back.
 ''' </summary>
 Public Class ImportExportTests

@@ -1,4 +1,4 @@
-''' <summary>J37: the options dialog (frmMainOption) from its buttons and the menu.</summary>
+''' <summary>The options dialog (frmMainOption) from its buttons and the menu.</summary>
 Public Class OptionTests
     Implements IDisposable
 

@@ -36,7 +36,7 @@ Public Module Program
     ''' <summary>
     ''' Quits as the program does (settings saved), then starts again as a new process would:
     ''' the shared objects of TermEditMainModule are made anew before FrmMain is created.
-    ''' The new start reads the files given here from its command line (J02).
+    ''' The new start reads the files given here from its command line.
     ''' </summary>
     Public Function Restart(ParamArray files() As String) As FrmMain
         Invoke(Main(), "sSaveMySettings")

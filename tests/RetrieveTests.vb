@@ -1,11 +1,11 @@
 ''' <summary>
-''' J33/J34: search a store by field (項目別検索 › 検索開始) and save the hits into another store
+''' Search a store by field (項目別検索 › 検索開始) and save the hits into another store
 ''' (保存 › frmSave), through the main window's own handlers. Stores a test opens are closed after it.
 ''' </summary>
 Public Class RetrieveTests
     Implements IDisposable
 
-    ''' <summary>s.tsc of jobs.md §5, with 用例, 出典, 分類 and レベル added.</summary>
+    ''' <summary>Three entries, with 用例, 出典, 分類 and レベル.</summary>
     Private Shared ReadOnly Sample() As String = {
         "<Eword>apple</Eword><Jword>りんご</Jword><Part>NOUN</Part><Flection1>apples</Flection1><Example>An apple a day.</Example>",
         "<Eword>disk</Eword><Jword>ディスク</Jword><Part>NOUN</Part><Flection1>disks</Flection1><Original>JIS | ISO</Original>",
@@ -88,7 +88,7 @@ Public Class RetrieveTests
         Assert.StartsWith("#" & t & " ", chosen)
     End Sub
 
-    ''' <summary>Keys typed in upper case; 後方一致 failed with them before (program.md slip 11).</summary>
+    ''' <summary>Keys typed in upper case; 後方一致 failed with them before.</summary>
     <Fact>
     Public Sub EachMethodOnTheOriginalWord_IgnoresCase_AndABadRegularExpressionFindsNothingQuietly()
         Dim s As Integer = NewStore(Sample)

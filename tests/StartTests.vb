@@ -1,4 +1,4 @@
-''' <summary>J01: the start, and a second start after the settings were saved as on quitting.</summary>
+''' <summary>The start, and a second start after the settings were saved as on quitting.</summary>
 Public Class StartTests
 
     <Fact>

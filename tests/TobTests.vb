@@ -1,5 +1,5 @@
 ''' <summary>
-''' J17 (TOBファイルを作成する) and the inflection dictionary of J35/J37: TobFileManager and cTobErrorMessage.
+''' TOBファイルを作成する and the inflection dictionary of 登録確認 and the options: TobFileManager and cTobErrorMessage.
 ''' </summary>
 Public Class TobTests
 
@@ -22,7 +22,7 @@ Public Class TobTests
     End Function
 
     <Fact>
-    Public Sub J17_WriteTob_WritesTheHeaderAndEntries_AndSkipsAnEntryWithoutEword()
+    Public Sub WriteTob_WritesTheHeaderAndEntries_AndSkipsAnEntryWithoutEword()
         Dim main As FrmMain = Program.Main()
         Dim fname As String = Path.Combine(Program.Scratch(), "x.tob")
         Using New Dialogs(DialogResult.OK)
@@ -77,7 +77,7 @@ Public Class TobTests
     End Function
 
     <Fact>
-    Public Sub J37_Reference_ShowsTheDictionaryStatus_AndTheChosenDictionaryIsOpenedAgainAtStart()
+    Public Sub Reference_ShowsTheDictionaryStatus_AndTheChosenDictionaryIsOpenedAgainAtStart()
         Dim main As FrmMain = Program.Main()
         Dim dir As String = Program.Scratch()
         Dim good As String = WriteDictionary(Path.Combine(dir, "x.tob"))
@@ -113,7 +113,7 @@ Public Class TobTests
     End Sub
 
     <Fact>
-    Public Sub J35_Confirm_WithTheDictionary_FindsRunFromRan()
+    Public Sub Confirm_WithTheDictionary_FindsRunFromRan()
         Dim main As FrmMain = Program.Main()
         Dim before As String = clsConfirmOption.SourceFlectionDic
         Using New Dialogs(DialogResult.OK)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J30: 移送開始 from the primary to the secondary store, and the transfer rules it rests on. Each
+''' 移送開始 from the primary to the secondary store, and the transfer rules it rests on. Each
 ''' test opens two new stores (訳語倉庫を開く, one per panel) and closes them again.
 ''' </summary>
 Public Class TransferTests
