@@ -77,8 +77,12 @@ Public Class TermEditTransferOption
 
     ''' <summary>標準に戻す</summary>
     Public Sub gReset()
-        TransferCopiedEntry = 1 : LabelTransfer = 0 : AutoPartGeneration = 0 : CommaToPipe = 0
-        TransferUnit = 0 : EntryDuplicate = 0
+        TransferCopiedEntry = xtDefinition.TransferActions.Transfer_Action
+        LabelTransfer = xtDefinition.TransferActions.NoTransfer_Action
+        AutoPartGeneration = xtDefinition.TransferActions.NoTransfer_Action
+        CommaToPipe = xtDefinition.TransferActions.NoTransfer_Action
+        TransferUnit = xtDefinition.TermTransferUnit.TransferEntrywise
+        EntryDuplicate = xtDefinition.DulicationActions.NotTransfer
         InheritJword = 1 : InheritPart = 1 : InheritAbrv = 1 : InheritExample = 1
         InheritOriginal = 1 : InheritClass = 1 : InheritLevel = 1 : InheritCase = 1
         SourceOriginalDoc = 1 : SourceClass = 1

@@ -80,7 +80,7 @@ Public Class TobFileManager
         End Try
         Try
             Using r As New BinaryReader(New MemoryStream(data), New System.Text.UTF8Encoding(False))
-                If data.Length < 8 OrElse System.Text.Encoding.ASCII.GetString(r.ReadBytes(8)) <> Magic Then Return 4
+                If data.Length < Magic.Length OrElse System.Text.Encoding.ASCII.GetString(r.ReadBytes(Magic.Length)) <> Magic Then Return 4
                 If r.ReadInt32() <> LayoutVersion Then Return 5
                 Version = r.ReadString()
                 ProductType = r.ReadBoolean() : PermitList = r.ReadBoolean() : PermitExtract = r.ReadBoolean() : Abbreviation = r.ReadBoolean()
