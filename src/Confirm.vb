@@ -843,7 +843,7 @@ Public Class Confirm
                     ' Set The Smaller Value of the Sort Key 1
                     '+++++++++++++++++++++++++++++++++++++++++++++++++
                     If .SortKey1 < seq(nseq - 1) Then
-                        seq(nseq - 1) = CInt(.SortKey1)
+                        seq(nseq - 1) = .SortKey1
                     End If
                 End If
 

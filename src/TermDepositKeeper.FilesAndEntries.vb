@@ -610,8 +610,6 @@ Partial Public Class TermDepositKeeper
         Return (TermDeposit(depo).TerminologyItems.Count)
     End Function
     Public Sub gDeleteTerm(ByVal depo As Integer, ByVal idx As Integer, ByVal keytbl As Boolean)
-        Dim entry As TerminologyItem_A
-        entry = TermDeposit(depo).TerminologyItems(idx)
         TermDeposit(depo).TerminologyItems.RemoveAt(idx)
         ' With keytbl False the key table is dropped and must be regenerated before use.
         If keytbl = False Then TermDeposit(depo).KeyTable = Nothing

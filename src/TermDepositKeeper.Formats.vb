@@ -270,7 +270,7 @@ Partial Public Class TermDepositKeeper
         Quat = """"
 
         ReDim Stemp(1)
-        Stemp(0) = CStr(";;xTerminology/<作成日>")
+        Stemp(0) = ";;xTerminology/<作成日>"
         ' Month and day are not zero-padded, so a single-digit month or day takes one character.
         Stemp(1) = CStr(VB.Year(Today)) + "/" + CStr(VB.Month(Today)) + "/" + CStr(VB.Day(Today))
         limit += 1 : ReDim Preserve MyLabel(limit)
@@ -280,56 +280,56 @@ Partial Public Class TermDepositKeeper
         ' are filled.
         If TermDeposit(depo).Label.GlossaryName <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<訳語集名>")
+            Stemp(0) = ";;xTerminology/<訳語集名>"
             Stemp(1) = TermDeposit(depo).Label.GlossaryName
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.OriginalDocument <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<文書名>")
+            Stemp(0) = ";;xTerminology/<文書名>"
             Stemp(1) = TermDeposit(depo).Label.OriginalDocument
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.ApplicationField <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<分類>")
+            Stemp(0) = ";;xTerminology/<分類>"
             Stemp(1) = TermDeposit(depo).Label.ApplicationField
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.GlossaryComment <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<内容>")
+            Stemp(0) = ";;xTerminology/<内容>"
             Stemp(1) = TermDeposit(depo).Label.GlossaryComment
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.Editors <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<編集>")
+            Stemp(0) = ";;xTerminology/<編集>"
             Stemp(1) = TermDeposit(depo).Label.Editors
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.Publisher <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<発行>")
+            Stemp(0) = ";;xTerminology/<発行>"
             Stemp(1) = TermDeposit(depo).Label.Publisher
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.History <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<編集履歴>")
+            Stemp(0) = ";;xTerminology/<編集履歴>"
             Stemp(1) = TermDeposit(depo).Label.History
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
         End If
         If TermDeposit(depo).Label.EditorsMemo <> "" Then
             ReDim Stemp(1)
-            Stemp(0) = CStr(";;xTerminology/<編集メモ>")
+            Stemp(0) = ";;xTerminology/<編集メモ>"
             Stemp(1) = TermDeposit(depo).Label.EditorsMemo
             limit += 1 : ReDim Preserve MyLabel(limit)
             MyLabel(limit) = clsCsvFormatter.gPack(Stemp, Seprator, Quat)
@@ -373,7 +373,7 @@ Partial Public Class TermDepositKeeper
     End Function
 
     Private Sub sPutMessage(ByVal msg As String)
-        uiCommonMessageBox.Text = CStr(msg)
+        uiCommonMessageBox.Text = msg
         ' DoEvents lets the new text paint before any long work that follows.
         Application.DoEvents()
     End Sub
