@@ -119,10 +119,10 @@ Public Class BenchWorker
             ' changed.
             If ReadyChange = 1 Then
                 m_ChangeStatus = Value
-                ' A value of 1 means the bench holds unsaved edits. It paints the frame and locks
+                ' Changed means the bench holds unsaved edits. It paints the frame and locks
                 ' the menus and store selection so the target store cannot change under the edit.
                 ' Any other value unlocks them.
-                If Value = 1 Then
+                If Value = eChanged.Changed Then
                     'Changed
                     MyForm.T_ButtonFrame.BackColor = ColorChanged
                     sSwitchMenu(False)
@@ -155,11 +155,11 @@ Public Class BenchWorker
         Next
         MyForm.T_Level.SelectedIndex = 0
         'ChangeStatus
-        ChangeStatus = 0
+        ChangeStatus = eChanged.NoChange
     End Sub
     Public Sub gAcceptFromWorkbench(ByVal depo As Integer)
         Try
-            If ChangeStatus = 1 Then
+            If ChangeStatus = eChanged.Changed Then
                 MsgBox("作業台の訳語エントリが変更されています｡" & "作業を完了してください。")
                 Return
             End If
@@ -266,7 +266,7 @@ Public Class BenchWorker
             .T_Example.Enabled = False
             .T_Abbreviation.Enabled = False
         End With
-        ChangeStatus = 0
+        ChangeStatus = eChanged.NoChange
         MyForm.CommonMessage.Text = "作業台：現在使用不可。作業台はプライマリまたはセカンダリ訳語倉庫が対象です。"
     End Sub
     Public Sub gClearWorkBench()
@@ -354,14 +354,14 @@ Public Class BenchWorker
             .T_TermClass.ImeMode = ImeMode.Off
         End With
         'ChangeStatus
-        ChangeStatus = 0
+        ChangeStatus = eChanged.NoChange
         'End ChangeStatus
     End Sub
     Public Sub gDisplayEntry(ByVal MyEntry As xTerminology.TerminologyItem_A)
         SaveEntry = MyEntry
         ' This reset must run before ReadyChange drops to 0, because the same assignment inside
         ' gRefresh is ignored while the gate is closed.
-        ChangeStatus = 0
+        ChangeStatus = eChanged.NoChange
 
         ReadyChange = 0
         gRefresh(MyEntry)
@@ -422,7 +422,7 @@ Public Class BenchWorker
         End If
         ' Status is cleared before the entry is read back, and DoEvents lets the unlocked menus
         ' repaint before the store update.
-        ChangeStatus = 0
+        ChangeStatus = eChanged.NoChange
         Application.DoEvents()
 
         tob = gGetEntry() '作業台にある訳語エントリ

@@ -78,20 +78,20 @@ Partial Public Class FrmMain
                 Case "TWH"
                     fType = 0
                 Case "TAB"
-                    fType = 3
+                    fType = TerminologyItem_A.TermFormat.xtMulti
                 Case "CSV"
-                    fType = 5
+                    fType = TerminologyItem_A.TermFormat.xtDual
                 Case Else
                     MsgBox("不正なヘッダラベルです。", , "ラベルのチェック")
                     FileClose(ifn)
                     Exit Sub
             End Select
         ElseIf L(0).StartsWith(";;LVEJ") Then
-            fType = 7
+            fType = TerminologyItem_A.TermFormat.LogoVistt
         Else
-            ' With no header, a csv extension in any letter case selects type 6 without asking.
+            ' With no header, a csv extension in any letter case selects xtMono without asking.
             If StrComp(cFileExpander(path), "csv", CompareMethod.Text) = 0 Then
-                fType = 6
+                fType = TerminologyItem_A.TermFormat.xtMono
             Else
 
                 With frmImportFormat
@@ -115,18 +115,18 @@ Partial Public Class FrmMain
                         Select Case .ExpFileFormat.Text
 
                             Case "タブ区切りファイル"
-                                fType = 4
+                                fType = TerminologyItem_A.TermFormat.xtMonoTerm
 
                             Case "csvファイル"
-                                fType = 6
+                                fType = TerminologyItem_A.TermFormat.xtMono
 
                             ' Only the first two names are added to ExpFileFormat.Items. These
                             ' names match only if ExpFileFormat.Text holds them.
                             Case "Logovista EtoJ ユーザ辞書フォーマット", "Logovista", "logovista", "LV", "lv"
-                                fType = 7
+                                fType = TerminologyItem_A.TermFormat.LogoVistt
 
                             Case "PDIC テキスト形式", "PDIC", "pdic"
-                                fType = 8
+                                fType = TerminologyItem_A.TermFormat.Pdic
 
                             Case Else
                                 MsgBox("ファイルの形式　" & .ExpFileFormat.Text & " はサポートされていません。")

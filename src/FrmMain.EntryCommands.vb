@@ -21,7 +21,7 @@ Partial Public Class FrmMain
         End If
         ' A status of 1 means the workbench holds unsaved edits, so deletion is refused until they
         ' are finished.
-        If clsBenchWorker.ChangeStatus = 1 Then
+        If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
             MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
             Exit Sub
         End If
@@ -65,7 +65,7 @@ Partial Public Class FrmMain
             End If
         End If
         ' These steps run after every path past the guards, including a No answer.
-        clsBenchWorker.ChangeStatus = 0
+        clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.NoChange
         clsDepositKeeper.gSwitchDeposit(depo, lIndex)
         clsDepositKeeper.gRefleshDepositList()
         clsDepositKeeper.gRefreshTermList(depo)
@@ -112,7 +112,7 @@ Partial Public Class FrmMain
             MsgBox("#" & depofrom + 1 & "訳語倉庫には訳語エントリが登録されていません。")
             Exit Sub
         End If
-        If clsBenchWorker.ChangeStatus = 1 Then
+        If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
             MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
             Exit Sub
         End If

@@ -156,7 +156,7 @@ Partial Public Class FrmMain
 
             ' Importing or exporting while the work bench holds unsaved entry changes is refused
             ' until that work is finished.
-            If clsBenchWorker.ChangeStatus = 1 Then
+            If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                 MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                 Exit Sub
             End If
@@ -237,7 +237,7 @@ Partial Public Class FrmMain
 
             CommonMessage.Text = ""
 
-            If clsBenchWorker.ChangeStatus = 1 Then
+            If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                 MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                 Exit Sub
             End If
@@ -263,26 +263,26 @@ Partial Public Class FrmMain
                 Select Case wOutFileFormat
                     Case "xTerminology 訳語集XMLソースファイル"
                         If optFrm.withlabel.checked Then
-                            wFileFormat = 1
+                            wFileFormat = TerminologyItem_A.TermFormat.xTerminology
                         Else
                             wFileFormat = 2
                         End If
                     Case "タブ区切りファイル"
                         If optFrm.withlabel.checked Then
-                            wFileFormat = 3
+                            wFileFormat = TerminologyItem_A.TermFormat.xtMulti
                         Else
-                            wFileFormat = 4
+                            wFileFormat = TerminologyItem_A.TermFormat.xtMonoTerm
                         End If
                     Case "csvファイル"
                         If optFrm.withlabel.checked Then
-                            wFileFormat = 5
+                            wFileFormat = TerminologyItem_A.TermFormat.xtDual
                         Else
-                            wFileFormat = 6
+                            wFileFormat = TerminologyItem_A.TermFormat.xtMono
                         End If
                     Case "Logovista EtoJ ユーザ辞書フォーマット", "Logovista", "logovista", "LV", "lv"
-                        wFileFormat = 7
+                        wFileFormat = TerminologyItem_A.TermFormat.LogoVistt
                     Case "PDIC テキスト形式", "PDIC", "pdic"
-                        wFileFormat = 8
+                        wFileFormat = TerminologyItem_A.TermFormat.Pdic
                     Case Else
                         ' Any text not listed here ends the export without opening a save dialog.
                         MsgBox("ファイルの形式　" & optFrm.ExpFileFormat.Text & " はサポートされていません。")

@@ -229,7 +229,7 @@ Partial Public Class FrmMain
                 ' Tabs 1 to 5 cannot be entered while the bench entry has unsaved changes.
                 ' SelectTab(0) raises this handler again for tab 0, and that inner call does the
                 ' scroll box setup, so this call exits at once.
-                If clsBenchWorker.ChangeStatus = 1 Then
+                If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                     MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                     MainTab.SelectTab(0)
                     Exit Sub
@@ -242,7 +242,7 @@ Partial Public Class FrmMain
                 EnterButton.Visible = False
                 T_ButtonFrame.Visible = False
             Case 2
-                If clsBenchWorker.ChangeStatus = 1 Then
+                If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                     MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                     MainTab.SelectTab(0)
                     Exit Sub
@@ -258,7 +258,7 @@ Partial Public Class FrmMain
                 EnterButton.Visible = False
                 T_ButtonFrame.Visible = False
             Case 3
-                If clsBenchWorker.ChangeStatus = 1 Then
+                If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                     MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                     MainTab.SelectTab(0)
                     Exit Sub
@@ -269,7 +269,7 @@ Partial Public Class FrmMain
                 EnterButton.Visible = False
                 T_ButtonFrame.Visible = False
             Case 4
-                If clsBenchWorker.ChangeStatus = 1 Then
+                If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                     MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                     MainTab.SelectTab(0)
                     Exit Sub
@@ -283,7 +283,7 @@ Partial Public Class FrmMain
                     RetrievedDeposit.Text = "現在項目別検索は利用できません"
                 End If
             Case 5
-                If clsBenchWorker.ChangeStatus = 1 Then
+                If clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.Changed Then
                     MsgBox("作業台の訳語エントリが変更されています｡作業を完了してください。")
                     MainTab.SelectTab(0)
                     Exit Sub

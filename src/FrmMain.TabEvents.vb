@@ -415,12 +415,12 @@ Partial Public Class FrmMain
             If TermDepositList.CurrentRow Is Nothing Then Exit Sub
 
             I = RetrievalTermListScroll.Value
-            ' Wheel input is translated into a scroll call: 0 and 1 are the ScrollEventType values
-            ' SmallDecrement and SmallIncrement, with the new value one step from the current one.
+            ' Wheel input is translated into a scroll call, with the new value one step from the
+            ' current one.
             If e.Delta > 0 Then
-                clsRetrieve.gScrollList(TermDepositList.CurrentRow.Index, 0, I - 1, I)
+                clsRetrieve.gScrollList(TermDepositList.CurrentRow.Index, ScrollEventType.SmallDecrement, I - 1, I)
             Else
-                clsRetrieve.gScrollList(TermDepositList.CurrentRow.Index, 1, I + 1, I)
+                clsRetrieve.gScrollList(TermDepositList.CurrentRow.Index, ScrollEventType.SmallIncrement, I + 1, I)
             End If
             RetrievalTermListScroll.Focus()
         Catch ex As Exception
@@ -470,9 +470,9 @@ Partial Public Class FrmMain
 
             I = DepositTermListScroll.Value
             If e.Delta > 0 Then
-                clsListContents.gScrollList(TermDepositList.CurrentRow.Index, 0, I - 1, I)
+                clsListContents.gScrollList(TermDepositList.CurrentRow.Index, ScrollEventType.SmallDecrement, I - 1, I)
             Else
-                clsListContents.gScrollList(TermDepositList.CurrentRow.Index, 1, I + 1, I)
+                clsListContents.gScrollList(TermDepositList.CurrentRow.Index, ScrollEventType.SmallIncrement, I + 1, I)
             End If
             DepositTermListScroll.Focus()
 

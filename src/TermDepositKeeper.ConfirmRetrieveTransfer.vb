@@ -381,7 +381,7 @@ Partial Public Class TermDepositKeeper
         ConfirmTransfer = MsgBox(msg, mstyle, "移送方法の確認") '20160302'
         If ConfirmTransfer = MsgBoxResult.No Then Windows.Forms.Cursor.Current = CursorSave : Exit Sub
 
-        If Opt.LabelTransfer = 1 Then
+        If Opt.LabelTransfer = xtDefinition.TransferActions.Transfer_Action Then
             If LabelContents Then TermDeposit(SecondaryDeposit).Label = TermDeposit(PrimaryDeposit).Label.Clone()
         End If
 
@@ -461,9 +461,9 @@ Partial Public Class TermDepositKeeper
                     'deposit has a duplicatedd entry (some conditions)'
                     d = d + 1 'DupEntry count increment'
                     Select Case Opt.EntryDuplicate
-                        Case 0 'No transfer'
+                        Case xtDefinition.DulicationActions.NotTransfer 'No transfer'
                             DupEntryStatus = "移送しない"
-                        Case 2 'replace'
+                        Case xtDefinition.DulicationActions.Replace 'replace'
                             DupEntryStatus = "置き換える"
                             I2 = Deposit(SecondaryDeposit).TerminologyItems.BinarySearch(Acceptable)
                             ' BinarySearch returns the bitwise complement of the insertion point
@@ -473,12 +473,12 @@ Partial Public Class TermDepositKeeper
                             If I2 < 0 Then I2 = I2 * -1 - 1 'I2>0の時はソートキーの重複'
                             TermDeposit(SecondaryDeposit).TerminologyItems.RemoveAt(n) 'この場合削除排除を行う'
                             I1 = gInsert(SecondaryDeposit, Acceptable, I2, False)
-                        Case 1 'Insert unconditiionally'
+                        Case xtDefinition.DulicationActions.Add 'Insert unconditiionally'
                             DupEntryStatus = "追加する"
                             I2 = Deposit(SecondaryDeposit).TerminologyItems.BinarySearch(Acceptable)
                             If I2 < 0 Then I2 = I2 * -1 - 1 'I2>0の時はソートキーの重複'
                             I1 = gInsert(SecondaryDeposit, Acceptable, I2, False)
-                        Case 3 'merge'
+                        Case xtDefinition.DulicationActions.Merge 'merge'
                             DupEntryStatus = "項目をマージする"
                             gDeleteTerm(SecondaryDeposit, n, False)
                             ' cMerge combines the class-level DupEntry with the incoming entry.
@@ -514,7 +514,7 @@ Partial Public Class TermDepositKeeper
         FinalCounts = TermDeposit(SecondaryDeposit).TerminologyItems.Count
 
         'deposit original deleted When continuous transfer is off'
-        If Opt.TransferCopiedEntry = 0 Then
+        If Opt.TransferCopiedEntry = xtDefinition.TransferActions.NoTransfer_Action Then
             gDiscardAllEntries(PrimaryDeposit, False)
             TermDeposit(PrimaryDeposit).ChangeStatus = "*"
         End If
@@ -575,11 +575,11 @@ Partial Public Class TermDepositKeeper
         End With
         End If
 
-        ' recfmt 3 and 7 are tab-separated and 5 is comma-separated. Returning here happens before
-        ' any file is opened.
-        If recfmt = 3 Or recfmt = 7 Then
+        ' xtMulti and LogoVistt are tab-separated and xtDual is comma-separated. Returning here
+        ' happens before any file is opened.
+        If recfmt = TermFormat.xtMulti Or recfmt = TermFormat.LogoVistt Then
             UnpackDelimiter = vbTab
-        ElseIf recfmt = 5 Then
+        ElseIf recfmt = TermFormat.xtDual Then
             UnpackDelimiter = ","
         Else
             MsgBox("不正なレコード形式です。")
@@ -600,7 +600,7 @@ Partial Public Class TermDepositKeeper
                     ReDim TermDeposit(depo).Label.XmlComment(0)
                     TermDeposit(depo).Label.XmlComment(0) = line
                 End If
-            ElseIf recfmt = 7 And Microsoft.VisualBasic.Left(line, 6) = ";;LVEJ" Then '//2017.10.31
+            ElseIf recfmt = TermFormat.LogoVistt And Microsoft.VisualBasic.Left(line, 6) = ";;LVEJ" Then '//2017.10.31
                 ReDim TermDeposit(depo).Label.XmlComment(0) '//2017.10.31
                 TermDeposit(depo).Label.XmlComment(0) = line '//2017.10.31
                 m = 1           '//2017.10.31

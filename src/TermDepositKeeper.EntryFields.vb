@@ -39,7 +39,7 @@ Partial Public Class TermDepositKeeper
         Dim charQuote As String
 
         charQuote = ControlChars.Quote
-        If recfmt = 5 OrElse recfmt = 6 Then
+        If recfmt = TermFormat.xtDual OrElse recfmt = TermFormat.xtMono Then
             '「，」形式
             strDlmt = ","
         Else
@@ -54,12 +54,12 @@ Partial Public Class TermDepositKeeper
         '０  見出し語を記録
         strLvArr(0) = Trim(dimFw(0))
         '１  品詞情報がないときの処理 2004/5/26 追加
-        If CStr(strLvArr(0)) = "" Then Mid(LvErr, 1, 1) = "1"
+        If strLvArr(0) = "" Then Mid(LvErr, 1, 1) = "1"
 
-        ' Format 7 takes English part names as they are, while every other format takes Japanese
+        ' LogoVistt takes English part names as they are, while every other format takes Japanese
         ' names and converts them. Both checks accept an empty part, so flag 2 is set only for an
         ' unrecognised non-empty name.
-        If recfmt = 7 Then
+        If recfmt = TermFormat.LogoVistt Then
             If sCheckPart(dimFw(2)) = True Then
                 strLvArr(1) = dimFw(2)
             Else
@@ -234,7 +234,7 @@ Partial Public Class TermDepositKeeper
         ing = "" : ed = "" : Part = "" : PartO = ""
 
         '品詞が空白の場合代替語に複数形語尾をつけ品詞をNOUNとしてフレクションに登録する
-        If OptionTransfer.AutoPartGeneration = 1 AndAlso MyEntry.part = "" Then
+        If OptionTransfer.AutoPartGeneration = TransferActions.Transfer_Action AndAlso MyEntry.part = "" Then
             MyEntry.part = "NOUN"
             MyEntry.Flection1 = cAppend_S(MyEntry.Eword, MyEntry.part)
             MyEntry.Flection2 = ""
@@ -244,7 +244,7 @@ Partial Public Class TermDepositKeeper
             Exit Sub
         End If
 
-        If OptionTransfer.AutoPartGeneration = 1 AndAlso MyEntry.part = "NOUN" Then
+        If OptionTransfer.AutoPartGeneration = TransferActions.Transfer_Action AndAlso MyEntry.part = "NOUN" Then
             ' NOUN and VERB forms are generated only when all four flections are empty, so typed
             ' forms are not replaced here.
             If MyEntry.Flection1 = "" AndAlso MyEntry.Flection2 = "" AndAlso MyEntry.Flection3 = "" AndAlso MyEntry.Flection4 = "" Then
@@ -258,7 +258,7 @@ Partial Public Class TermDepositKeeper
                 Exit Sub
             End If
             '品詞がVERBで過去形が空白の場合に過去形を自動生成する
-        ElseIf OptionTransfer.AutoPartGeneration = 1 AndAlso MyEntry.part = "VERB" Then
+        ElseIf OptionTransfer.AutoPartGeneration = TransferActions.Transfer_Action AndAlso MyEntry.part = "VERB" Then
             If MyEntry.Flection1 = "" AndAlso MyEntry.Flection2 = "" AndAlso MyEntry.Flection3 = "" AndAlso MyEntry.Flection4 = "" Then
 
                 '変換したフレクションが挿入されていないため従来どおり動詞の変化形語尾を生成する
@@ -347,7 +347,7 @@ Partial Public Class TermDepositKeeper
         Dim o() As TerminologyItem_A
 
         '複数の単語ごとに同じ項目を複写（対訳集の場合は「|」で区切る）
-        If opt = 1 Then
+        If opt = TermTransferUnit.TransferJwordwise Then
             sep = "|"
         End If
 

@@ -707,7 +707,7 @@ Partial Public Class TermDepositKeeper
 
         '' does not highlight in red. gSwitchDeposit does this. gRefresh does not.
 
-        TermEditMainModule.clsBenchWorker.ChangeStatus = 0  ' it's a deletion not an Add.
+        TermEditMainModule.clsBenchWorker.ChangeStatus = BenchWorker.eChanged.NoChange  ' it's a deletion not an Add.
 
         TermEditMainModule.clsDepositKeeper.gSwitchDeposit(depo, Rownum)
         TermEditMainModule.clsDepositKeeper.gRefleshDepositList()

@@ -169,18 +169,18 @@ Public Class frmMainOption
         CheckAutoPartGeneration.CheckState = clsTransferOption.AutoPartGeneration
         CheckCommaToPipe.CheckState = clsTransferOption.CommaToPipe
 
-        If clsTransferOption.TransferUnit = 0 Then
+        If clsTransferOption.TransferUnit = xtDefinition.TermTransferUnit.TransferEntrywise Then
             OptionEachEntry.Checked = True
         Else
             OptionEachJword.Checked = True
         End If
 
-        ' Any value other than 0, 1 and 2 shows as merge and is saved back as 3.
-        If clsTransferOption.EntryDuplicate = 0 Then
+        ' Any value other than NotTransfer, Replace and Add shows as merge and is saved back as Merge.
+        If clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.NotTransfer Then
             OptionNotTransfer.Checked = True
-        ElseIf clsTransferOption.EntryDuplicate = 2 Then
+        ElseIf clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Replace Then
             OptionReplace.Checked = True
-        ElseIf clsTransferOption.EntryDuplicate = 1 Then
+        ElseIf clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Add Then
             OptionAdd.Checked = True
         Else
             OptionMerge.Checked = True
@@ -318,22 +318,21 @@ Public Class frmMainOption
         clsTransferOption.CommaToPipe = CType(CheckCommaToPipe.CheckState, Short)
 
         If OptionEachEntry.Checked = True Then
-            clsTransferOption.TransferUnit = 0
+            clsTransferOption.TransferUnit = xtDefinition.TermTransferUnit.TransferEntrywise
         Else
-            clsTransferOption.TransferUnit = 1
+            clsTransferOption.TransferUnit = xtDefinition.TermTransferUnit.TransferJwordwise
         End If
 
         ' There is no Else. After sShowTransferOption one of the four buttons is always checked,
-        ' so a code is always written. The codes do not follow the on-screen order: not transfer
-        ' 0, add 1, replace 2, merge 3.
+        ' so a code is always written.
         If OptionNotTransfer.Checked = True Then
-            clsTransferOption.EntryDuplicate = 0
+            clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.NotTransfer
         ElseIf OptionReplace.Checked = True Then
-            clsTransferOption.EntryDuplicate = 2
+            clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Replace
         ElseIf OptionAdd.Checked = True Then
-            clsTransferOption.EntryDuplicate = 1
+            clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Add
         ElseIf OptionMerge.Checked = True Then
-            clsTransferOption.EntryDuplicate = 3
+            clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Merge
         End If
 
         ' 項目別継承条件TF
