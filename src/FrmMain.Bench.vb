@@ -284,7 +284,6 @@ Partial Public Class FrmMain
     End Sub
     Private Sub sRefreshConfirmList()
         Dim iii As Integer
-        Dim chdep As String
         Dim chdepo(-1) As String
         Try
             DepositCheckedList.Items.Clear()
@@ -296,9 +295,8 @@ Partial Public Class FrmMain
                         ' The label is the 1-based store number and its file name, e.g. store 0
                         ' with file a.txt shows "1. a.txt". Every Deposit value must be a valid
                         ' index into clsDepositKeeper.Deposit.
-                        chdep = ConfirmDepositTable(iii).Deposit + 1 & ". " _
+                        chdepo(iii) = ConfirmDepositTable(iii).Deposit + 1 & ". " _
                             & clsDepositKeeper.Deposit(ConfirmDepositTable(iii).Deposit).FileName
-                        chdepo(iii) = chdep
                     Next
                     Me.DepositCheckedList.Items.AddRange(chdepo)
 

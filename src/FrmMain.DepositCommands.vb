@@ -784,12 +784,9 @@ Partial Public Class FrmMain
             End If
 
             ' 訳語集の内容に変更があるか調べる。
-            Dim change_status As String
-            change_status = clsDepositKeeper.Deposit(index).ChangeStatus
-
             ' "*" in ChangeStatus marks unsaved changes, and only then is the second confirmation
             ' shown.
-            If change_status = "*" Then
+            If clsDepositKeeper.Deposit(index).ChangeStatus = "*" Then
 
                 message = "訳語倉庫 #" & index + 1 & "  " & target_file_name & _
                 " の内容は変更されています。変更を無視して削除しますか？"

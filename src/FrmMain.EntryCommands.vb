@@ -59,9 +59,7 @@ Partial Public Class FrmMain
                     clsDepositKeeper.CurrentIndex = lIndex
                 End If
                 clsDepositKeeper.Deposit(depo).DepositDataGrid.Focus()
-                Dim lCount As Integer
-                lCount = clsDepositKeeper.Deposit(depo).TerminologyItems.Count
-                CommonMessage.Text = "登録エントリ数：　" & lCount
+                CommonMessage.Text = "登録エントリ数：　" & clsDepositKeeper.Deposit(depo).TerminologyItems.Count
             End If
         End If
         ' These steps run after every path past the guards, including a No answer.

@@ -55,8 +55,7 @@ Partial Public Class FrmMain
 
     Private Sub P_Delete_Click(sender As Object, e As EventArgs) Handles P_Delete.Click
         Try
-            Dim DepositNo As Integer = clsDepositKeeper.CurrentPrimary
-            sDeleteEntry(DepositNo)
+            sDeleteEntry(clsDepositKeeper.CurrentPrimary)
 
         Catch
             MsgBox("P_Delete_Clickで予期しないエラーが発生しました。" & vbCr &
@@ -67,8 +66,7 @@ Partial Public Class FrmMain
 
     Private Sub S_Delete_Click(sender As Object, e As EventArgs) Handles S_Delete.Click
         Try
-            Dim DepositNo As Integer = clsDepositKeeper.CurrentSecondary
-            sDeleteEntry(DepositNo)
+            sDeleteEntry(clsDepositKeeper.CurrentSecondary)
 
         Catch
             MsgBox("S_Delete_Clickで予期しないエラーが発生しました。" & vbCr &
@@ -80,8 +78,7 @@ Partial Public Class FrmMain
     Private Sub mnu_Delete_Click(sender As Object, e As EventArgs) Handles mnu_Delete.Click
         Try
             ' The context menu acts on whichever deposit is current, not on a fixed panel.
-            Dim DepositNo As Integer = clsDepositKeeper.CurrentDeposit
-            sDeleteEntry(DepositNo)
+            sDeleteEntry(clsDepositKeeper.CurrentDeposit)
 
         Catch
             MsgBox("mnu_Delete_Clickで予期しないエラーが発生しました。" & vbCr &

@@ -313,8 +313,7 @@ Partial Public Class FrmMain
             ' "\\" means no inflection dictionary is set. The default then comes from the
             ' TermViewData folder, not TermEditData.
             If .optc_SourceFlectionDic = "\\" Then
-                Dim tmpFolder As String = CommonApplicationString & "\TermViewData\"
-                clsConfirmOption.SourceFlectionDic = tmpFolder & "基礎単語.tob"
+                clsConfirmOption.SourceFlectionDic = CommonApplicationString & "\TermViewData\" & "基礎単語.tob"
             End If
             clsConfirmOption.CR = .optc_CR
             clsConfirmOption.Mark = .optc_Mark

@@ -288,7 +288,6 @@ Partial Public Class FrmMain
     '訳語移送操作のコントロール
     Private Sub TransferStart_Click(sender As Object, e As EventArgs) Handles TransferStart.Click
 
-        Dim s As Integer
         Try
             CommonMessage.Text = ""
             ' -1 marks an unset primary or secondary deposit.
@@ -305,10 +304,9 @@ Partial Public Class FrmMain
             clsDepositKeeper.EventDisabled = True
             ' Exit Sub and errors both pass through Finally, so EventDisabled is always restored.
             clsDepositKeeper.gTransfer(clsTransferOption)
-            s = clsDepositKeeper.CurrentSecondary
             ' Selects the destination deposit so the refreshed term list shows the transfer
             ' result.
-            TermDepositList.CurrentCell = TermDepositList(0, s)
+            TermDepositList.CurrentCell = TermDepositList(0, clsDepositKeeper.CurrentSecondary)
             TermDepositList.Rows(TermDepositList.CurrentRow.Index).Selected = True
             clsDepositKeeper.gRefreshTermList(-1)
             clsDepositKeeper.gRefleshDepositList()
@@ -496,14 +494,11 @@ Partial Public Class FrmMain
         ' The shared menu is expected to open only on RichTextBox controls. Option Strict Off
         ' makes this an implicit cast that fails on any other source control.
         Dim RetrieveBox As RichTextBox = SharedContextMenu.SourceControl
-        Dim C As String
 
         If RetrieveBox Is Nothing = False Then
-            C = CType(sender,
-                  ToolStripMenuItem).Text
             ' The action runs only when the caption matches, so renaming the menu item silently
             ' disables it.
-            If C = "切り取り" Then
+            If CType(sender, ToolStripMenuItem).Text = "切り取り" Then
                 If RetrieveBox.SelectionLength > 0 Then
                     RetrieveBox.Cut()
                 End If
@@ -512,11 +507,8 @@ Partial Public Class FrmMain
     End Sub
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         Dim RetrieveBox As RichTextBox = SharedContextMenu.SourceControl
-        Dim C As String
         If RetrieveBox Is Nothing = False Then
-            C = CType(sender,
-                  ToolStripMenuItem).Text
-            If C = "コピー" Then
+            If CType(sender, ToolStripMenuItem).Text = "コピー" Then
                 If RetrieveBox.SelectionLength > 0 Then
                     RetrieveBox.Copy()
                 End If
@@ -526,12 +518,9 @@ Partial Public Class FrmMain
     Private Sub PasteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PasteToolStripMenuItem.Click
 
         Dim RetrieveBox As RichTextBox = SharedContextMenu.SourceControl
-        Dim C As String
 
         If RetrieveBox Is Nothing = False Then
-            C = CType(sender,
-                  ToolStripMenuItem).Text
-            If C = "貼り付け" Then
+            If CType(sender, ToolStripMenuItem).Text = "貼り付け" Then
 
                 RetrieveBox.Paste()
 
