@@ -384,7 +384,7 @@ Public Class BenchWorker
         Dim EntryCount As Integer '追加後の最後の訳語エントリの序数
         Dim ret As Integer
         Dim Obj As Object
-        Dim tob As xTerminology.TerminologyItem_A
+        Dim BenchEntry As xTerminology.TerminologyItem_A
         Dim SmallFlectionChange As Boolean
 
         'selection Entry
@@ -425,10 +425,10 @@ Public Class BenchWorker
         ChangeStatus = eChanged.NoChange
         Application.DoEvents()
 
-        tob = gGetEntry() '作業台にある訳語エントリ
+        BenchEntry = gGetEntry() '作業台にある訳語エントリ
 
         '部分一致していれば、SmallFlectionChange = True
-        SmallFlectionChange = cIsIdenticalFlections(tob, todelEntry)
+        SmallFlectionChange = cIsIdenticalFlections(BenchEntry, todelEntry)
 
         'binding解除
         clsDepositKeeper.Deposit(depo).DepositDataGrid.DataSource = Nothing
@@ -438,13 +438,13 @@ Public Class BenchWorker
             ' old entry and the insertion index needs no shift.
             clsDepositKeeper.gDeleteTerm(depo, idx, SmallFlectionChange)
         End If
-        idx = clsDepositKeeper.Deposit(depo).TerminologyItems.BinarySearch(tob)
+        idx = clsDepositKeeper.Deposit(depo).TerminologyItems.BinarySearch(BenchEntry)
 
         ' BinarySearch returns the bitwise complement of the insertion point when the entry is not
         ' found, so -n-1 recovers it: -4 becomes 3. A found equal entry is inserted at its own
         ' position. TerminologyItems must already be sorted by the item comparer.
         If idx < 0 Then idx = idx * -1 - 1
-        clsDepositKeeper.gInsert(depo, tob, idx, SmallFlectionChange)
+        clsDepositKeeper.gInsert(depo, BenchEntry, idx, SmallFlectionChange)
 
         'binding再設定
         clsDepositKeeper.EventDisabled = True

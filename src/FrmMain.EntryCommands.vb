@@ -118,13 +118,13 @@ Partial Public Class FrmMain
         Dim lIndex As Integer = clsDepositKeeper.Deposit(depofrom).DepositDataGrid.CurrentRow.Index
         Dim myItem As xTerminology.TerminologyItem_A = clsDepositKeeper.Deposit(depofrom).TerminologyItems(lIndex).Clone
         Dim icopy As xTerminology.TerminologyItem_A
-        Dim sDelete As String, iStyle As MsgBoxStyle
+        Dim sMessage As String, iStyle As MsgBoxStyle
         If lIndex <> -1 Then
-            sDelete = "下の訳語エントリのコピーを #" & depoto + 1 & " 訳語倉庫に移送します。よろしいですか？" & vbCrLf & vbCrLf &
+            sMessage = "下の訳語エントリのコピーを #" & depoto + 1 & " 訳語倉庫に移送します。よろしいですか？" & vbCrLf & vbCrLf &
                       "　　　" & myItem.Eword & vbCrLf & vbCrLf &
                       "（なお、この機能はドラッグ・アンド・ドロップでも可能です。）"
             iStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2
-            If MsgBox(sDelete, iStyle, "移送の確認") = MsgBoxResult.No Then Exit Sub
+            If MsgBox(sMessage, iStyle, "移送の確認") = MsgBoxResult.No Then Exit Sub
         End If
         ' The target grid is detached before its list is edited; it is rebound after the insert.
         clsDepositKeeper.Deposit(depoto).DepositDataGrid.DataSource = Nothing

@@ -72,10 +72,10 @@ Partial Public Class FrmMain
             frmSplashScreen.Show()
             Call sReadInInitial()
 
-            ' Command is set by sReadInInitial, so that call must come first. Files given on the
-            ' command line replace the saved store list, so the saved check targets are not
+            ' CommandLineGiven is set by sReadInInitial, so that call must come first. Files given on
+            ' the command line replace the saved store list, so the saved check targets are not
             ' restored for them. "\" means no saved target.
-            If LastConfirmTarget <> "\" AndAlso Command = False Then ConfirmDepositTable = sConfirmTargetRestore(LastConfirmTarget)
+            If LastConfirmTarget <> "\" AndAlso CommandLineGiven = False Then ConfirmDepositTable = sConfirmTargetRestore(LastConfirmTarget)
             Call sRefreshConfirmList()
             clsConfirm.gOpenFlectionDictionary(clsConfirmOption.SourceFlectionDic)
             Call sRefreshSelectionItem()
@@ -147,13 +147,13 @@ Partial Public Class FrmMain
     Private Function sEndApp() As Integer
         ' Counts stores whose ChangeStatus is "*". If any exist, the user must agree to quit
         ' without saving.
-        Dim BookmarkedTable As Integer
+        Dim ChangedDepositCount As Integer
         If clsDepositKeeper.Deposit Is Nothing = False Then
             For i As Integer = 0 To clsDepositKeeper.Deposit.Length - 1
-                If clsDepositKeeper.Deposit(i).ChangeStatus = "*" Then BookmarkedTable += 1
+                If clsDepositKeeper.Deposit(i).ChangeStatus = "*" Then ChangedDepositCount += 1
             Next
-            If BookmarkedTable > 0 Then
-                Dim msg As String = "変更されている訳語倉庫が " & BookmarkedTable & "個存在します。" & vbCrLf & vbCrLf & _
+            If ChangedDepositCount > 0 Then
+                Dim msg As String = "変更されている訳語倉庫が " & ChangedDepositCount & "個存在します。" & vbCrLf & vbCrLf & _
                                     "これらの変更をすべて保存しないで終了しますか？"
                 ' DefaultButton2 makes No the default, so pressing Enter does not throw away
                 ' changes.
@@ -414,14 +414,14 @@ Partial Public Class FrmMain
         clsBenchWorker.gDisableInput()
         Dim status As Integer
         ' Command-line files, separated by spaces, replace the list restored from settings. Both
-        ' indices become -1 and Command blocks the confirm-target restore in MyStartup.
+        ' indices become -1 and CommandLineGiven blocks the confirm-target restore in MyStartup.
         If commandline <> "" Then
             Dim TE As New CsvFormatter
             LastDepositTable = TE.gUnpack(commandline, " ", "")
             TE = Nothing
             LastPrimary = -1
             LastSecondary = -1
-            Command = True
+            CommandLineGiven = True
         End If
         If LastDepositTable Is Nothing = False Then
             ' Every non-empty entry opens a new store, even when its file is missing or the entry

@@ -85,11 +85,10 @@ Partial Public Class FrmMain
     Private ConfirmDepositTable() As xTerminology.xtDefinition.CheckedItem
 
     ''' <summary>
-    ''' Both flags start as False, so event handlers run normally from the moment the form is
-    ''' created. If either is left True, the handlers that test it stay suppressed until it is
-    ''' cleared.
+    ''' Both flags start as False. While EventDisable is True, the handlers that test it stay
+    ''' suppressed; CommandLineGiven is set when files are given on the command line.
     ''' </summary>
-    Private Command As Boolean   'イベントハンドラ無効
+    Private CommandLineGiven As Boolean   'コマンドラインでファイル指定あり
     Private svPart As String            'パートの一時退避
     Private EventDisable As Boolean    '全イベント無効
     ''' <summary>

@@ -176,13 +176,13 @@ Public Class ListContents
     Private Function sEditPage(ByVal depo As Integer, ByRef vol As Integer, ByVal direction As Integer) As String
         Dim cntr As Integer
         Dim DepositSize As Integer
-        Dim capitree As TerminologyItem_A
+        Dim Entry As TerminologyItem_A
         Dim ListSize As Integer
         Dim EditVol As Integer
         Dim LineFrom As Integer
         Dim EditBuf As String = ""
         Dim Index() As Integer
-        Dim LineSize As Boolean
+        Dim AtEndOfList As Boolean
 
         DepositSize = clsDepositKeeper.Deposit(depo).TerminologyItems.Count
         EditVol = vol
@@ -193,7 +193,7 @@ Public Class ListContents
             If RangeHigh + EditVol >= DepositSize Then
                 EditVol -= RangeHigh + EditVol - DepositSize
                 'Detect the end of list
-                LineSize = True
+                AtEndOfList = True
             End If
             LineFrom = RangeHigh
             RangeHigh += EditVol
@@ -213,11 +213,11 @@ Public Class ListContents
 
         For cntr = 0 To EditVol - 1
             Index(cntr) = EditBuf.Length
-            capitree = clsDepositKeeper.gReffByIndex(depo, LineFrom + cntr)
-            EditBuf &= cEditLineSingle(capitree, clsListOption)
+            Entry = clsDepositKeeper.gReffByIndex(depo, LineFrom + cntr)
+            EditBuf &= cEditLineSingle(Entry, clsListOption)
         Next
 
-        If LineSize = True Then
+        If AtEndOfList = True Then
             'Repeated until dummy liness exiets but unchanged number of lines 
             'even if long EOL was written in the next line
             EndOfList = True

@@ -349,13 +349,13 @@ Public Class Retrieve
     Private Function sEditPage(ByVal depo As Integer, ByRef vol As Integer, ByVal direction As Integer) As String
         Dim cntr As Integer
         Dim DepositSize As Integer
-        Dim capitree As TerminologyItem_A
+        Dim Entry As TerminologyItem_A
         Dim ListSize As Integer
         Dim EditVol As Integer
         Dim LineFrom As Integer
         Dim EditBuf As String = ""
         Dim Index() As Integer
-        Dim LineSize As Boolean
+        Dim AtEndOfList As Boolean
 
         DepositSize = clsDepositKeeper.Deposit(depo).RetrievedEntryIndex.Length
         EditVol = vol
@@ -366,7 +366,7 @@ Public Class Retrieve
             If RangeHigh + EditVol >= DepositSize Then
                 EditVol -= RangeHigh + EditVol - DepositSize
                 'Detect the end of list
-                LineSize = True
+                AtEndOfList = True
             End If
             LineFrom = RangeHigh
             RangeHigh += EditVol
@@ -387,12 +387,12 @@ Public Class Retrieve
             Index(cntr) = EditBuf.Length
 
             ' The found-entry position is mapped to its store index before the entry is read.
-            capitree = clsDepositKeeper.gReffByIndex _
+            Entry = clsDepositKeeper.gReffByIndex _
             (depo, clsDepositKeeper.Deposit(depo).RetrievedEntryIndex(LineFrom + cntr))
-            EditBuf &= cEditLineSingle(capitree, clsListOption)
+            EditBuf &= cEditLineSingle(Entry, clsListOption)
         Next
 
-        If LineSize = True Then
+        If AtEndOfList = True Then
             'Repeated until dummy liness exiets but unchanged number of lines 
             'even if long EOL was written in the next line
             EndOfList = True

@@ -227,20 +227,20 @@ Partial Public Class TermDepositKeeper
         Dim Acceptable As xTerminology.TerminologyItem_A
         Dim conf_entry() As xTerminology.xtDefinition.TermsListEntry = Nothing 'confirmed entry: temporary buf of confirmed list
         Dim confirmed_entry As xTerminology.xtDefinition.TermsListEntry
-        Dim IDet As Integer
-        Dim IDetInit As Integer
+        Dim FirstDeposit As Integer
+        Dim LastDeposit As Integer
 
         ' A negative n collects the hits of every deposit, while n >= 0 collects those of that
         ' deposit only.
         If n < 0 Then
-            IDet = 0
-            IDetInit = TermDeposit.Length - 1
+            FirstDeposit = 0
+            LastDeposit = TermDeposit.Length - 1
         Else
-            IDet = n
-            IDetInit = n
+            FirstDeposit = n
+            LastDeposit = n
         End If
 
-        For idx_of_deposit = IDet To IDetInit
+        For idx_of_deposit = FirstDeposit To LastDeposit
             Do Until TermDeposit(idx_of_deposit).CurrentIndex = -1
                 n_hit = TermDeposit(idx_of_deposit).CurrentIndex
                 ' cnt is incremented before the array grows, so the new entry goes at cnt - 1.
@@ -336,7 +336,7 @@ Partial Public Class TermDepositKeeper
         Dim Acceptable, SerArg, Entry As xTerminology.TerminologyItem_A
         Dim DupEntryStatus As String = ""
         Dim DelSts As Boolean
-        Dim EntryJpn As String = ""
+        Dim PreviousEword As String = ""
         Dim SpliJword, gyou() As String
 
         ' The button caption also records whether a transfer is running. A click while it shows 中止
@@ -350,17 +350,17 @@ Partial Public Class TermDepositKeeper
 
         Dim ConfirmTransfer As Integer
 
-        Dim j, m, FrockPos As Integer
+        Dim j, m, SplitEntryCount As Integer
         Dim PrimaryDeposit As Integer = m_CurrentPrimary
         Dim SecondaryDeposit As Integer = m_CurrentSecondary
         Dim TransferingCount As Integer = TermDeposit(PrimaryDeposit).TerminologyItems.Count
         Dim InitialCount As Integer = TermDeposit(SecondaryDeposit).TerminologyItems.Count
         Dim FinalCounts As Integer
         Dim TransferJword As String = "" 'Jword for label contents transferring decision'
-        Dim LabelTransfer As Boolean
+        Dim NeedsSort As Boolean
 
         ' A target that already has entries always gets sorted after the transfer.
-        If TermDeposit(SecondaryDeposit).TerminologyItems.Count > 0 Then LabelTransfer = True '新設項目は全て転送'
+        If TermDeposit(SecondaryDeposit).TerminologyItems.Count > 0 Then NeedsSort = True '新設項目は全て転送'
         Dim LabelContents As Boolean = sLabelContents(PrimaryDeposit)
         ' Returns without doing anything only when there are neither entries nor label text to
         ' transfer.
@@ -420,10 +420,10 @@ Partial Public Class TermDepositKeeper
             'effectivelly adapted only when sorted by English Word'
             'V1.5 correction
 
-            If StrComp(serArg.Eword, EntryJpn, CompareMethod.Text) = -1 Then
-                LabelTransfer = True
+            If StrComp(serArg.Eword, PreviousEword, CompareMethod.Text) = -1 Then
+                NeedsSort = True
             End If
-            EntryJpn = serArg.Eword
+            PreviousEword = serArg.Eword
 
             'Suppressing the pronunciation comma of Jword as Option'
             sGenPartInfo(serArg, Opt)
@@ -450,9 +450,9 @@ Partial Public Class TermDepositKeeper
 
             'V1.4a: スプリットワード出力対応'
             entries = sSplitJword(serArg, Opt.TransferUnit)
-            ' sSplitJword may return several entries for one source item. FrockPos counts them for
-            ' the summary.
-            FrockPos += entries.Length
+            ' sSplitJword may return several entries for one source item. SplitEntryCount counts
+            ' them for the summary.
+            SplitEntryCount += entries.Length
             For j = 0 To entries.Length - 1
                 Acceptable = entries(j)
                 sGetInheritant(Acceptable, YakuryoSourceDocName, Opt, ApplicationFieldName)
@@ -504,7 +504,7 @@ Partial Public Class TermDepositKeeper
         Next
         uiCommonProgressBar.Visible = False
 
-        If LabelTransfer Then
+        If NeedsSort Then
             sPutMessage("ソート中")
             TermDeposit(SecondaryDeposit).TerminologyItems.Sort()
         End If
@@ -527,7 +527,7 @@ Partial Public Class TermDepositKeeper
         ' Deposit numbers in the summary are one-based.
         Dim s1 As String = "移送元：　　　　　　　　　訳語倉庫＃" & PrimaryDeposit + 1 & vbCrLf
         Dim s2 As String = "移送数：　　　　　　　　　" & TransferingCount & vbCrLf
-        Dim s21 As String = "（訳語分割後）：　　　　　" & FrockPos & vbCrLf
+        Dim s21 As String = "（訳語分割後）：　　　　　" & SplitEntryCount & vbCrLf
         Dim s3 As String = "移送先：　　　　　　　　　訳語倉庫＃" & SecondaryDeposit + 1 & vbCrLf
         Dim s4 As String = "移送先移送前：　　　　　　" & InitialCount & vbCrLf
         Dim s5 As String = "　　　移送後：　　　　　　" & FinalCounts & vbCrLf

@@ -431,7 +431,7 @@ Partial Public Class TermDepositKeeper
         Dim TOBsts As Integer
         Dim fn As String
         Dim i As Integer
-        Dim OpenFailed As Boolean = False
+        Dim TobOpened As Boolean = False
         Dim NotSetHead As Integer
         Dim permitExtraxt As Boolean
         Dim permitList As Boolean
@@ -505,7 +505,7 @@ Partial Public Class TermDepositKeeper
                 Exit Sub
             End If
             ' From here on the opened file is closed by gClose in Finally, also after an error.
-            OpenFailed = True
+            TobOpened = True
             TermDeposit(depo).TobPath = tobfname
             With uiCommonProgressBar
                 .Minimum = 1
@@ -541,7 +541,7 @@ Partial Public Class TermDepositKeeper
             ' Finally also runs on the Exit Sub paths above, so the completion message and cursor
             ' restore also happen on cancel.
             uiCommonProgressBar.Visible = False
-            If OpenFailed = True Then
+            If TobOpened = True Then
                 myTob.gClose()
             End If
             myTob = Nothing

@@ -272,7 +272,7 @@ Partial Public Class TermDepositKeeper
         Dim k As Integer
         Dim l As Integer
         Dim hit As String
-        Dim terminator As String = ""
+        Dim BaseForm As String = ""
         Dim dmax As Integer
         Dim idx As Integer
         Dim dent As xTerminology.TerminologyItem_A
@@ -381,7 +381,7 @@ Partial Public Class TermDepositKeeper
                     If dent.Eword.Split(New Char() {" "c}).Length = 1 AndAlso _
                        StrComp(lkey, dent.Eword, vbTextCompare) <> 0 AndAlso _
                        Not posflg Then
-                        terminator = dent.Eword
+                        BaseForm = dent.Eword
                         baseAc = True
                     End If
                     sSaveEntryInfomation(depo, dent, TermDeposit(depo).KeyTable(i).entryid, sdp, wlen, posflg)
@@ -389,17 +389,17 @@ Partial Public Class TermDepositKeeper
                 End If
             End If
         Next i
-        ' terminator now holds the base form. Hyphens and quotes are stripped as in the search
+        ' BaseForm is the base form found above. Hyphens and quotes are stripped as in the search
         ' word so it lines up with the key table. The scan stops at the first key that differs.
         If baseAc Then
             posflg = False
-            terminator = cCutOut(terminator, "-")
-            terminator = cCutOut(terminator, """")
-            dmax = terminator.Length
-            SearchStart_C = gSearchStart(depo, terminator)
+            BaseForm = cCutOut(BaseForm, "-")
+            BaseForm = cCutOut(BaseForm, """")
+            dmax = BaseForm.Length
+            SearchStart_C = gSearchStart(depo, BaseForm)
             For k = SearchStart_C To TermDeposit(depo).KeyTable.Count - 1
                 hit = TermDeposit(depo).KeyTable(k).entrykey
-                If hit <> terminator Then Exit For
+                If hit <> BaseForm Then Exit For
                 dent = TermDeposit(depo).TerminologyItems.Item(TermDeposit(depo).KeyTable(k).entryid)
                 sSaveEntryInfomation(depo, dent, TermDeposit(depo).KeyTable(k).entryid, sdp, baseLen, posflg)
             Next k
@@ -429,7 +429,7 @@ Partial Public Class TermDepositKeeper
         Dim ent As xTerminology.TerminologyItem_A
         Dim F() As String
         Dim hopeLen As Integer
-        Dim acError As Boolean
+        Dim AbbreviationHit As Boolean
         Dim bni As Integer
         Dim cr As Integer
         Dim cr2 As Integer
@@ -466,7 +466,7 @@ Partial Public Class TermDepositKeeper
                 ent = gReffByIndex(depo, TermDeposit(depo).KeyTable(k).entryid)
                 ptbl = sTrsMakeWordTable(ent.Eword)
                 p = w
-                acError = False
+                AbbreviationHit = False
                 '略語処理
                 If (StrComp(wstr, ent.Abbreviation, CompareMethod.Text) = 0) _
                 OrElse (StrComp(wstr, ent.Abbreviation & "s", CompareMethod.Text) = 0) Then
@@ -476,7 +476,7 @@ Partial Public Class TermDepositKeeper
                     tm = src.gGetString(wdtbl(idx).WordPos, wstr.Length, cr, cr2, "")
                     If (StrComp(tm, ent.Abbreviation, CompareMethod.Binary) = 0) _
                     OrElse (StrComp(tm, ent.Abbreviation & "s", CompareMethod.Binary) = 0) Then
-                        acError = True
+                        AbbreviationHit = True
                     Else
                         w = 0
                     End If
@@ -491,7 +491,7 @@ Partial Public Class TermDepositKeeper
                         sv_Count = 0
                     End If
                     marked = w
-                    sSaveEntryInfomation(depo, ent, TermDeposit(depo).KeyTable(k).entryid, sdp, hopeLen, acError)
+                    sSaveEntryInfomation(depo, ent, TermDeposit(depo).KeyTable(k).entryid, sdp, hopeLen, AbbreviationHit)
                 End If
             Next k
         Next i

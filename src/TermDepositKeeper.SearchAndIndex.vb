@@ -241,7 +241,7 @@ Partial Public Class TermDepositKeeper
 
     Public Function gFindTopRetrieval(ByVal depo As Integer, ByVal cap As String) As Integer
 
-        Dim more As Integer
+        Dim lower As Integer
         Dim pos As Integer
         Dim limit As Integer
         Dim upper As Integer
@@ -255,10 +255,10 @@ Partial Public Class TermDepositKeeper
         limit = TermDeposit(depo).RetrievedEntryIndex.Length - 1
         conc = cCutOut(LCase(cap), "-")
 
-        more = 0
+        lower = 0
         upper = limit
-        Do While more <= upper
-            pos = (more + upper) / 2
+        Do While lower <= upper
+            pos = (lower + upper) / 2
             detector = cCutOut(LCase(gReffByIndex(depo, TermDeposit(depo).RetrievedEntryIndex(pos)).Eword), "-")
             judgement = StrComp(conc, detector, CompareMethod.Text)
             Select Case judgement
@@ -267,7 +267,7 @@ Partial Public Class TermDepositKeeper
                 Case 0
                     Exit Do
                 Case 1
-                    more = pos + 1
+                    lower = pos + 1
             End Select
         Loop
 

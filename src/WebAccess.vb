@@ -50,26 +50,26 @@ Public Class WebAccess
 
     Public Sub gAccessInternet(ByVal txt As String, _
                                 ByVal turget As String)
-        Dim State As String
+        Dim Url As String
         Dim i As Integer
-        Dim Msg As String
-        State = ""
+        Dim EncodedTerm As String
+        Url = ""
         ' UrlEncode turns spaces into "+" and "/" into "%2F". Both are rewritten, so "a b/c"
         ' becomes "a%20b/c".
-        Msg = System.Web.HttpUtility.UrlEncode(txt.Trim)
-        Msg = xTerminology.xtCommonSubroutine.cReplaceChr(Msg, "+", "%20")
-        Msg = xTerminology.xtCommonSubroutine.cReplaceChr(Msg, "%2F", "/")
+        EncodedTerm = System.Web.HttpUtility.UrlEncode(txt.Trim)
+        EncodedTerm = xTerminology.xtCommonSubroutine.cReplaceChr(EncodedTerm, "+", "%20")
+        EncodedTerm = xTerminology.xtCommonSubroutine.cReplaceChr(EncodedTerm, "%2F", "/")
         With Me
-            ' If turget matches no Name, State stays empty. If several match, the last one wins.
+            ' If turget matches no Name, Url stays empty. If several match, the last one wins.
             For i = 0 To WebPageTable.Length - 1
                 If turget = WebPageTable(i).Name Then
                     ' Only a truly empty txt opens TopPage. Whitespace-only text goes to BaseURL
                     ' with an empty term.
                     If txt = "" Then
-                        State = WebPageTable(i).TopPage
+                        Url = WebPageTable(i).TopPage
                     Else
                         ' Every "???" is replaced, and entry 6 holds two of them.
-                        State = WebPageTable(i).BaseURL.Replace("???", Msg)
+                        Url = WebPageTable(i).BaseURL.Replace("???", EncodedTerm)
                     End If
                 End If
             Next i
@@ -78,7 +78,7 @@ Public Class WebAccess
         Uritbl = Nothing
         DONTSAVE = False
         MyForm.MainTab.SelectTab(5)
-        MyForm.WebPage.Navigate(State)
+        MyForm.WebPage.Navigate(Url)
     End Sub
 
     Public Sub gAccessInternetDirect(ByVal url As String)

@@ -85,10 +85,10 @@ Public Class frmValidationPanel
             If fd.ShowDialog() <> DialogResult.OK Then
                 Exit Sub
             End If
-            Dim schemafilename As String = fd.FileName
-            If schemafilename <> "" Then
-                If Dir(schemafilename, FileAttribute.Normal) = "" Then
-                    MsgBox("指定されたファイルがありません。" & Chr(13) & schemafilename)
+            Dim glossaryFileName As String = fd.FileName
+            If glossaryFileName <> "" Then
+                If Dir(glossaryFileName, FileAttribute.Normal) = "" Then
+                    MsgBox("指定されたファイルがありません。" & Chr(13) & glossaryFileName)
                     Exit Sub
                 Else
                     ' Lets the form repaint after the file dialog closes, before the validation
@@ -104,7 +104,7 @@ Public Class frmValidationPanel
                     End Try
                     ' Clears the previous run so old results are not mixed with new ones.
                     ValResult.Text = ""
-                    TermEditMainModule.clsXmlDocument.gValidate(schemafilename, schemas, ValResult)
+                    TermEditMainModule.clsXmlDocument.gValidate(glossaryFileName, schemas, ValResult)
                     ' The next dialog opens in this folder. It is not updated when validation is
                     ' skipped earlier.
                     InitDir = xTerminology.xtCommonSubroutine.cExtractPath(fd.FileName)
