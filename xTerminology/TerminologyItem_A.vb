@@ -6,7 +6,7 @@ Imports System.ComponentModel
 <Serializable()> Public Class TerminologyItem_A
     Implements IComparable, ICloneable
 
-    ''' <summary>インポート／エキスポートの形式コード（xDictFormat と同じ番号）</summary>
+    ''' <summary>インポート／エキスポートの形式コード（xTerminology = 1 のほかは xDictFormat と同じ番号）</summary>
     Public Enum TermFormat
         xTerminology = 1
         xtMulti = 3

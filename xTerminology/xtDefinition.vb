@@ -137,7 +137,7 @@ Namespace xtDefinition
 End Namespace
 
 Namespace dictFormat
-    ''' <summary>辞書ファイル形式（TermFormat と同じ番号）</summary>
+    ''' <summary>辞書ファイル形式（XML_XTERM = 0 のほかは TermFormat と同じ番号）</summary>
     Public Enum xDictFormat
         XML_XTERM = 0
         TAB_XTERM = 3
