@@ -14,7 +14,7 @@ Public Class BenchTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        clsBenchWorker.ChangeStatus = 0
+        clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.NoChange
         main.MainTab.SelectTab(0)
         Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
             Do While clsDepositKeeper.Deposit.Length > 1
@@ -30,7 +30,7 @@ Public Class BenchTests
     ' ---- helpers: the user's steps ----
 
     Private Function EmptyPrimary() As Integer
-        clsBenchWorker.ChangeStatus = 0
+        clsBenchWorker.ChangeStatus = clsBenchWorker.eChanged.NoChange
         Dim d As Integer = clsDepositKeeper.CurrentPrimary
         clsDepositKeeper.gDiscardAllEntries(d, True)
         clsDepositKeeper.gSwitchDeposit(d, -1)
@@ -96,7 +96,7 @@ Public Class BenchTests
         Program.Invoke(clsDepositKeeper, "sHandleDragDrop", clsDepositKeeper.Deposit(depo).DepositDataGrid, e)
     End Sub
 
-    ' ---- the jobs ----
+    ' ---- the bench's tasks ----
 
     <Fact>
     Public Sub AddOnTheBench_KeepsEveryFieldInSortOrder_AndRefusesAnEmptyEword()
@@ -380,8 +380,7 @@ Public Class BenchTests
     <Fact>
     Public Sub TextDraggedFrom登録確認_BecomesAnEntry_EvenAfterAClickOnThatGrid()
         Add("apple", "りんご")
-        Dim g As DataGridView = clsDepositKeeper.Deposit(p).DepositDataGrid
-        Program.Invoke(clsDepositKeeper, "sHandleMouseDown", g, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+        Program.Invoke(clsDepositKeeper, "sHandleMouseDown", clsDepositKeeper.Deposit(p).DepositDataGrid, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         Dim ent As New TerminologyItem_A
         ent.Eword = xtCommonSubroutine.cFormat(" hard" & vbCrLf & "  disk ", "N").Trim      ' as SourceText_MouseDown builds it
         Drop(p, ent)
@@ -419,7 +418,7 @@ Public Class BenchTests
         Assert.Equal(0, list.SelectionStart)
     End Sub
 
-    ' ---- the rules the jobs rest on ----
+    ' ---- the rules those tasks rest on ----
 
     <Fact>
     Public Sub SortOrderAndDuplicateDetection()

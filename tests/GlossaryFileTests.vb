@@ -260,8 +260,7 @@ Public Class GlossaryFileTests
             Assert.Contains("上書き完了　訳語エントリ数：　3", said)
             Assert.Equal("", Store(n).ChangeStatus)
             Dim x As New XmlDocument
-            Dim got As New List(Of TerminologyItem_A)
-            Assert.Equal(3, x.gReadSourceFile(New Collector(got), 0, Path.Combine(dir, name), main.CommonProgressBar))
+            Assert.Equal(3, x.gReadSourceFile(New Collector(New List(Of TerminologyItem_A)), 0, Path.Combine(dir, name), main.CommonProgressBar))
             Assert.Equal("出版社", x.Publisher)
             Assert.Equal("TermEdit " & main.CurrentVersion & "【試用版】", x.ProgramName)
         Next
@@ -306,8 +305,7 @@ Public Class GlossaryFileTests
         Using New Dialogs(Program.ChooseFile(Path.Combine(dir, "b.txt")))
             Click("SaveAs_Click")
         End Using
-        Dim got As New List(Of TerminologyItem_A)
-        Assert.Equal(3, clsXmlDocument.gReadSourceFile(New Collector(got), 0, Path.Combine(dir, "b.txt"), main.CommonProgressBar))
+        Assert.Equal(3, clsXmlDocument.gReadSourceFile(New Collector(New List(Of TerminologyItem_A)), 0, Path.Combine(dir, "b.txt"), main.CommonProgressBar))
     End Sub
 
     <Fact>

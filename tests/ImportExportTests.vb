@@ -93,7 +93,7 @@ Public Class ImportExportTests
         Dim file As String = Path.Combine(Program.Scratch(), "x.csv")
         Try
             Fill()
-            clsDepositKeeper.gExport(0, file, 5, clsRegistry.XTSM)
+            clsDepositKeeper.gExport(0, file, TerminologyItem_A.TermFormat.xtDual, clsRegistry.XTSM)
             Assert.Equal(New String() {
                 ";;xTerminology/<作成日>," & Today.Year & "/" & Today.Month & "/" & Today.Day,
                 ";;xTerminology/<訳語集名>,テスト用語集",
@@ -124,7 +124,7 @@ Public Class ImportExportTests
         Try
             Fill()
             clsDepositKeeper.gAdd(0, New TerminologyItem_A(0, {"run", "VERB", "走る"}) With {.Stat2 = "1", .Stat5 = "2"})
-            Assert.Equal(4, clsDepositKeeper.gExport(0, file, 7, clsRegistry.XTSM))
+            Assert.Equal(4, clsDepositKeeper.gExport(0, file, TerminologyItem_A.TermFormat.LogoVistt, clsRegistry.XTSM))
             Assert.Equal(";;LVEJ User Dictionary Text File Format version A.1", IO.File.ReadAllLines(file)(0))
 
             Clear()
@@ -152,7 +152,7 @@ Public Class ImportExportTests
         Dim file As String = Path.Combine(Program.Scratch(), "p.txt")
         Try
             Fill()
-            Assert.Equal(3, clsDepositKeeper.gExport(0, file, 8, clsRegistry.XTSM))
+            Assert.Equal(3, clsDepositKeeper.gExport(0, file, TerminologyItem_A.TermFormat.Pdic, clsRegistry.XTSM))
             Assert.Equal({"apple", "(果物)りんご|林檎 / An apple a day, keeps the doctor away."}, IO.File.ReadAllLines(file).Take(2).ToArray())
 
             Clear()
@@ -200,8 +200,8 @@ Public Class ImportExportTests
 
     ''' <summary>
     ''' The readers' checks: an unknown part name, a bad priority letter and an empty 原語 are logged
-    ''' next to the file and the rest still loads (the empty 原語 once stopped the import in the key
-    ''' table); an empty file is refused; an entry type declined leaves no log behind.
+    ''' next to the file and the rest still loads; an empty file is refused; an entry type declined
+    ''' leaves no log behind.
     ''' </summary>
     <Fact>
     Public Sub FlaggedLinesAreLogged_AndTheRestOfTheFileLoads()

@@ -67,7 +67,7 @@ Public Class OptionTests
         Assert.Equal({0, 0, 1, 2}, pages)
         Assert.Equal(1S, clsListOption.FontSize)
         Assert.Equal(0S, clsTransferOption.EntryDuplicate)
-        clsTransferOption.EntryDuplicate = 2
+        clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Replace
         clsConfirmOption.Mark = 0
         Dim shown As Boolean
         Show("TransferOptionButton_Click", Function(o)

@@ -48,8 +48,7 @@ Public Module Program
 
     ''' <summary>Calls one of the main window's own (private) routines.</summary>
     Public Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
-        Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        Return m.Invoke(target, args)
+        Return target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(target, args)
     End Function
 
     ''' <summary>Reads a (private) field of the main window.</summary>

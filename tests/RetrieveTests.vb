@@ -88,7 +88,7 @@ Public Class RetrieveTests
         Assert.StartsWith("#" & t & " ", chosen)
     End Sub
 
-    ''' <summary>Keys typed in upper case; 後方一致 failed with them before.</summary>
+    ''' <summary>Keys typed in upper case.</summary>
     <Fact>
     Public Sub EachMethodOnTheOriginalWord_IgnoresCase_AndABadRegularExpressionFindsNothingQuietly()
         Dim s As Integer = NewStore(Sample)
@@ -130,7 +130,7 @@ Public Class RetrieveTests
             Assert.Equal("保存するデータがありません。", dlg.All)
         End Using
 
-        ' With every store closed, the handler's own message (an exception message before).
+        ' With every store closed, the handler's own message.
         opened.Clear()
         Do While clsDepositKeeper.Deposit IsNot Nothing
             Program.CloseStore(0)
@@ -142,7 +142,7 @@ Public Class RetrieveTests
 
     ''' <summary>
     ''' With no other store left, an earlier save's target list (made when there were more stores)
-    ''' must not send the hits into their own store (it emptied the store); 保存 says another store is needed.
+    ''' must not send the hits into their own store; 保存 says another store is needed.
     ''' </summary>
     <Fact>
     Public Sub SaveWithNoOtherStoreLeft_LeavesTheSearchedStoreAsItIs()
@@ -208,7 +208,7 @@ Public Class RetrieveTests
 
     ''' <summary>
     ''' The hits saved are those of the current store; that store, not the last searched one, is left
-    ''' out of the targets (offering it emptied it and failed with an index error).
+    ''' out of the targets.
     ''' </summary>
     <Fact>
     Public Sub SaveHitsOfAnEarlierSearch_DoesNotOfferTheirOwnStore()

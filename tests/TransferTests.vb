@@ -110,7 +110,7 @@ Public Class TransferTests
     Public Sub RefusedForAnEmptyPrimary_WhenNotConfirmed_WithoutASecondary_AndWithoutAPrimary()
         Assert.Equal("プライマリ訳語倉庫には移送する訳語エントリはありません", Transfer(DialogResult.OK).All)
         Fill(P, E("apple", "NOUN", "りんご"))
-        clsTransferOption.LabelTransfer = 1
+        clsTransferOption.LabelTransfer = xtDefinition.TransferActions.Transfer_Action
         clsDepositKeeper.Deposit(P).Label.GlossaryName = "用語集A"
         Cursor.Current = Cursors.Default
         Assert.Contains("以下の要領で", Transfer(DialogResult.No).All)
@@ -125,8 +125,8 @@ Public Class TransferTests
 
     <Fact>
     Public Sub MoveEmptiesThePrimary_AndThePropertiesGoAlongAsACopyOfTheirOwn()
-        clsTransferOption.TransferCopiedEntry = 0
-        clsTransferOption.LabelTransfer = 1
+        clsTransferOption.TransferCopiedEntry = xtDefinition.TransferActions.NoTransfer_Action
+        clsTransferOption.LabelTransfer = xtDefinition.TransferActions.Transfer_Action
         clsDepositKeeper.Deposit(P).Label.GlossaryName = "用語集A"
         Fill(P, E("apple", "NOUN", "りんご"))
         Assert.Contains("　　訳語集プロパティ情報を移す", Transfer().Seen(0))
@@ -142,9 +142,9 @@ Public Class TransferTests
     <InlineData(1, "走る | 実行する | 動かす", "VERB:動かす,VERB:実行する,VERB:走る")>
     <InlineData(1, "走る、実行する", "VERB:実行する,VERB:走る")>
     Public Sub CommaToPipe_AndSplitPerTranslation(ByVal unit As Short, ByVal jword As String, ByVal expected As String)
-        clsTransferOption.CommaToPipe = 1
+        clsTransferOption.CommaToPipe = xtDefinition.TransferActions.Transfer_Action
         clsTransferOption.TransferUnit = unit
-        clsTransferOption.EntryDuplicate = 1
+        clsTransferOption.EntryDuplicate = xtDefinition.DulicationActions.Add
         Fill(P, E("run", "VERB", jword))
         Dim dlg As Dialogs = Transfer()
         Assert.Equal(expected, PartJword(S))
@@ -153,7 +153,7 @@ Public Class TransferTests
 
     <Fact>
     Public Sub AutomaticPartGivesAnEmptyPartANounWithItsPlural_AndVerbsTheirForms()
-        clsTransferOption.AutoPartGeneration = 1
+        clsTransferOption.AutoPartGeneration = xtDefinition.TransferActions.Transfer_Action
         Fill(P, E("box", "", "箱"), E("cat", "NOUN", "猫"), E("mouse", "NOUN", "ねずみ", "", "", "", "mice"), E("stop", "VERB", "止まる"))
         Transfer()
         Dim got As List(Of String) = Items(S).Select(Function(x) String.Join("/", x.part, x.Flection1, x.Flection2, x.Flection3, x.Flection4)).ToList()
